@@ -217,7 +217,7 @@ Partial Public Class Form1
         ' The value is stored as a string. A missing value is seeded with 0, so only a stored 1
         ' (from I Agree) starts the update check.
         If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Adware Removal Tool by DORMEVAN", "AgreementAccepted", Nothing) = Nothing Then
-            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Adware Removal Tool by DORMEVAN", "AgreementAccepted", 0, RegistryValueKind.String)
+            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Adware Removal Tool by DORMEVAN", "AgreementAccepted", "0", RegistryValueKind.String)
 
         End If
         If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Adware Removal Tool by DORMEVAN", "AgreementAccepted", Nothing) = 1 Then
@@ -251,7 +251,7 @@ Partial Public Class Form1
     Private Sub Button_IAgree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_IAgree.Click
         ' The acceptance is saved before the update starts, so the agreement is not shown as
         ' required on the next launch.
-        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Adware Removal Tool by DORMEVAN", "AgreementAccepted", 1, RegistryValueKind.String)
+        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Adware Removal Tool by DORMEVAN", "AgreementAccepted", "1", RegistryValueKind.String)
         Call start_updating()
     End Sub
 
@@ -498,7 +498,7 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub Background_Worker_for_update_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles Background_Worker_for_update.DoWork
-        Call Version_Update.main()
+        Call Database.Main()
     End Sub
 
     Private Sub Timer_update_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_update.Tick

@@ -160,4 +160,182 @@ Module Functions
         Return _ReturnString
     End Function
 
+    ''' <summary>
+    ''' Writes a string value, creating its key when missing; for example the RunOnce entry of the
+    ''' next-boot cleaner.
+    ''' </summary>
+    Public Sub make_reg_entry(ByVal key_path As String, ByVal value_name As String, ByVal value_data As String)
+        Try
+            My.Computer.Registry.SetValue(key_path, value_name, value_data, RegistryValueKind.String)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Whether a path holds one of the exclusions, ignoring case. Blank entries exclude nothing.
+    ''' </summary>
+    Public Function Is_Excluded(ByVal path As String, ByVal exclusions As List(Of String)) As Boolean
+        For Each item As String In exclusions
+            If Not String.IsNullOrEmpty(item) AndAlso Not item.Equals(" ") AndAlso path.ToLower.Contains(item.ToLower) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The adware name of the first keyword ("name&lt;split&gt;keyword") that the text equals, or
+    ''' holds when matchExactString is off, ignoring case; Nothing when none fits.
+    ''' </summary>
+    Public Function Find_Keyword(ByVal text As String, ByVal searchFilters As List(Of String), ByVal matchExactString As Boolean) As String
+        For Each find_what As String In searchFilters
+            Dim keyword As String = RightOf(find_what, "<split>").ToLower
+            If keyword = Nothing OrElse keyword.Equals(" ") Then Continue For
+            If text.ToLower.Equals(keyword) OrElse (Not matchExactString AndAlso text.ToLower.Contains(keyword)) Then
+                Return LeftOf(find_what, "<split>")
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Adds a find to the scan results unless a row of the same type already holds its path.
+    ''' </summary>
+    Public Sub Add_Scan_Result(ByVal Name As String, ByVal Type As String, ByVal Path As String)
+        For Each row As DataRow In local_dataset.Tables(Table_Scan_Result_Table_name).Rows
+            If row(clm_sr_type).ToString = Type AndAlso row(clm_sr_path).ToString.ToLower = Path.ToLower Then Exit Sub
+        Next
+        local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Add(New String() {Name, Type, Path})
+    End Sub
+
+#Region "Scan stages"
+    ' Each stage feeds the lists of the definitions to a search engine. Advanced_Search_Status
+    ' (Advanced Mode) is the depth: Basic Mode looks only at each listed location's own entries,
+    ' Advanced Mode also goes through their subfolders and subkeys.
+
+    ''' <summary>
+    ''' Files in the program and user folders (common names as substrings, file names exactly), junk
+    ''' files in the junk folders and files in the system folder, whose subfolders are never searched.
+    ''' </summary>
+    Public Sub Action_file_search()
+        For Each folder As String In List_Path_allpath_for_folder
+            FastFileSearch(folder, List_Name_Common_for_files, List_Name_exception_for_system, Advanced_Search_Status, False, "File")
+            FastFileSearch(folder, List_Name_file1, List_Name_exception_for_system, Advanced_Search_Status, True, "File")
+        Next
+        For Each folder As String In List_Path_Junk_Folder
+            FastFileSearch(folder, List_Name_junk_name, List_Name_exception_for_system, Advanced_Search_Status, False, "File")
+        Next
+        For Each folder As String In List_Path_system32_path
+            FastFileSearch(folder, List_Name_system32_name0, List_Name_exception_for_system, False, False, "File")
+            FastFileSearch(folder, List_Name_system32_name1, List_Name_exception_for_system, False, True, "File")
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Folders whose name holds a common name or equals a folder name.
+    ''' </summary>
+    Public Sub Action_folder_search()
+        For Each folder As String In List_Path_allpath_for_folder
+            FastFolderSearch(folder, List_Name_Common_for_folders, List_Name_exception_for_system, Advanced_Search_Status, False, "Folder")
+            FastFolderSearch(folder, List_Name_Folder1, List_Name_exception_for_system, Advanced_Search_Status, True, "Folder")
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The path of a location written as in the location table ("VARIABLE--&gt;&gt;rest of the
+    ''' path"), or Nothing when the variable is unset or the path holds an exclusion.
+    ''' </summary>
+    Private Function Direct_Location(ByVal location As String) As String
+        Dim folder As String = Environment.GetEnvironmentVariable(LeftOf(location, "-->>"))
+        If folder = Nothing Then Return Nothing
+        Dim full_path As String = folder & "\" & RightOf(location, "-->>")
+        If Is_Excluded(full_path, List_Name_exception_for_system) Then Return Nothing
+        Return full_path
+    End Function
+
+    Public Sub Action_direct_file_finder()
+        For Each entry As String In List_Name_direct_file_finder
+            If StatusOfCancel Then Exit Sub
+            Dim full_path As String = Direct_Location(RightOf(entry, "<split>"))
+            If full_path <> Nothing AndAlso My.Computer.FileSystem.FileExists(full_path) Then Add_Scan_Result(LeftOf(entry, "<split>"), "File", full_path)
+        Next
+    End Sub
+
+    Public Sub Action_direct_folder_finder()
+        For Each entry As String In List_Name_direct_folder_finder
+            If StatusOfCancel Then Exit Sub
+            Dim full_path As String = Direct_Location(RightOf(entry, "<split>"))
+            If full_path <> Nothing AndAlso My.Computer.FileSystem.DirectoryExists(full_path) Then Add_Scan_Result(LeftOf(entry, "<split>"), "Folder", full_path)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Shortcuts whose arguments hold an adware url. The row keeps the target, so that the repair
+    ''' saves the shortcut again without its arguments.
+    ''' </summary>
+    Public Sub Action_Shortcut_Find()
+        For Each folder As String In List_Path_Shortcut_Folder
+            If StatusOfCancel Then Exit Sub
+            Find_Files.main(folder, "*.lnk", List_Name_exception_for_system, Advanced_Search_Status)
+            For Each shortcut_path As String In Find_Files.file_found_full_name
+                p_CurrentLocation = shortcut_path
+                scanned_counting = scanned_counting + 1
+                Try
+                    Dim shortcut_file As Object = CreateObject("WScript.Shell").CreateShortcut(shortcut_path)
+                    Dim name As String = Find_Keyword(shortcut_file.Arguments, List_Name_url, False)
+                    If name IsNot Nothing Then Add_Scan_Result(name, "Shortcut", shortcut_path & " <Target> " & shortcut_file.TargetPath)
+                Catch ex As Exception
+                End Try
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Registry keys the definitions name by their full path ("HKEY_CURRENT_USER\Software\...").
+    ''' </summary>
+    Public Sub Action_direct_regkey_finder()
+        For Each entry As String In List_Name_direct_regkey_finder
+            If StatusOfCancel Then Exit Sub
+            Dim key_path As String = RightOf(entry, "<split>").TrimEnd("\"c)
+            If Not key_path.Contains("\") OrElse Is_Excluded(key_path, List_Name_exception_for_registry) Then Continue For
+            Try
+                Dim hive As RegistryKey = {Registry.ClassesRoot, Registry.CurrentUser, Registry.LocalMachine, Registry.CurrentConfig, Registry.Users}.FirstOrDefault(Function(root) root.Name = LeftOf(key_path, "\"))
+                If hive IsNot Nothing AndAlso hive.OpenSubKey(RightOf(key_path, "\")) IsNot Nothing Then
+                    Dim last_separator As Integer = key_path.LastIndexOf("\")
+                    Add_Scan_Result(LeftOf(entry, "<split>"), "Registry Key", key_path.Substring(0, last_separator) & " <RegKey:> " & key_path.Substring(last_separator + 1))
+                End If
+            Catch ex As Exception
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' First collects the CLSID and uninstall subkeys whose data names an adware, then searches the
+    ''' registry locations for the names (substrings) and for the file and folder names and the
+    ''' collected subkeys (exactly), and the homepage and value locations for adware urls in data.
+    ''' </summary>
+    Public Sub Action_Registry_search()
+        Dim exact_keywords As New List(Of String)
+        exact_keywords.AddRange(List_Name_All1)
+        For Each key As RegistryKey In List_Path_Registry_GUID_Path.Concat(List_Path_uninstall_Registry)
+            If StatusOfCancel Then Exit Sub
+            Search_CLSID.main(key, "<all>", "<all>", List_Name_all0, False, exact_keywords, "Searching in Registry")
+        Next
+        For Each key As RegistryKey In List_Path_allpath_for_registry
+            FastRegistrySearch(key, List_Name_all0, List_Name_exception_for_registry, True, True, False, Advanced_Search_Status, False)
+            FastRegistrySearch(key, exact_keywords, List_Name_exception_for_registry, True, True, False, Advanced_Search_Status, True)
+        Next
+        For Each key As RegistryKey In List_Path_Homepage_Registry.Concat(List_Path_Registry_value_path)
+            FastRegistrySearch(key, List_Name_url, List_Name_exception_for_registry, False, False, True, Advanced_Search_Status, False)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Files of the browsers' profile folders that hold an adware url, subfolders included.
+    ''' </summary>
+    Public Sub Action_brow_search()
+        For Each browser As String In List_Name_browser_path
+            SearchEngine_for_brow.main(browser, List_Name_url, List_Name_exception_for_system, True, False)
+        Next
+    End Sub
+#End Region
+
 End Module

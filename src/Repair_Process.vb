@@ -1043,6 +1043,23 @@ Module Repair_Process
         Catch ex As Exception
         End Try
     End Sub
+    ''' <summary>
+    ''' Puts back the default registry values of the definitions. Each entry reads "uid &lt;path&gt;
+    ''' key &lt;reg_value&gt; value name &lt;reg_data&gt; data &lt;reg_type&gt; kind", the kind named
+    ''' as in RegistryValueKind (String, DWord, ...). A missing key is created.
+    ''' </summary>
+    Sub Action_default_registry()
+        p_Current_Status = "Restoring Default Registry"
+        For Each entry As String In List_Name_default_registry
+            Try
+                Dim key_path As String = centerOf(entry, " <path> ", " <reg_value> ")
+                Dim value_kind As Microsoft.Win32.RegistryValueKind = [Enum].Parse(GetType(Microsoft.Win32.RegistryValueKind), RightOf(entry, " <reg_type> "), True)
+                p_CurrentLocation = key_path
+                My.Computer.Registry.SetValue(key_path, centerOf(entry, " <reg_value> ", " <reg_data> "), centerOf(entry, " <reg_data> ", " <reg_type> "), value_kind)
+            Catch ex As Exception
+            End Try
+        Next
+    End Sub
     Private Sub killtask(ByVal processname As String)
         Dim killproc() As Process
         Dim p1 As Process
