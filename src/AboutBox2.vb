@@ -35,26 +35,26 @@ Partial Public Class AboutBox2
         Me.Label_Product_Name.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold)
         Me.Label_Product_Name.Location = New System.Drawing.Point(152, 24)
         Me.Label_Product_Name.Name = "Label_Product_Name"
-        Me.Label_Product_Name.Size = New System.Drawing.Size(260, 20)
+        Me.Label_Product_Name.AutoSize = True
         Me.Label_Product_Name.Text = "Adware Removal Tool by DORMEVAN"
         '
         'Label_Version
         '
         Me.Label_Version.Location = New System.Drawing.Point(152, 56)
         Me.Label_Version.Name = "Label_Version"
-        Me.Label_Version.Size = New System.Drawing.Size(260, 20)
+        Me.Label_Version.AutoSize = True
         Me.Label_Version.Text = "Version: " & App_Version
         '
         'Label_Author
         '
         Me.Label_Author.Location = New System.Drawing.Point(152, 84)
         Me.Label_Author.Name = "Label_Author"
-        Me.Label_Author.Size = New System.Drawing.Size(260, 20)
+        Me.Label_Author.AutoSize = True
         Me.Label_Author.Text = "Author: DORMEVAN"
         '
         'Button_OK
         '
-        Me.Button_OK.Location = New System.Drawing.Point(337, 117)
+        Me.Button_OK.Location = New System.Drawing.Point(353, 117)
         Me.Button_OK.Name = "Button_OK"
         Me.Button_OK.Size = New System.Drawing.Size(75, 23)
         Me.Button_OK.TabIndex = 0
@@ -63,7 +63,7 @@ Partial Public Class AboutBox2
         'AboutBox2
         '
         Me.AcceptButton = Me.Button_OK
-        Me.ClientSize = New System.Drawing.Size(424, 152)
+        Me.ClientSize = New System.Drawing.Size(440, 152)
         Me.Controls.Add(Me.PictureBox_Logo)
         Me.Controls.Add(Me.Label_Product_Name)
         Me.Controls.Add(Me.Label_Version)
@@ -73,7 +73,7 @@ Partial Public Class AboutBox2
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "AboutBox2"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "About Author"
         CType(Me.PictureBox_Logo, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

@@ -98,4 +98,30 @@ Public Class Form_Tests
             Environment.SetEnvironmentVariable("PATH", path_before)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub A_finished_repair_with_a_removal_scheduled_registers_the_next_boot_cleaner()
+        Registry_Set(Tool_Key, "AgreementAccepted", "0")
+        Startup.Main()
+        IO.File.WriteAllText(cleansched_file_fullname, "file ->> locked.dat" & vbCrLf)
+        Dim cleaner As String = Home_Directory & "\Repair_Process.exe"
+        If IO.File.Exists(cleaner) Then IO.File.Delete(cleaner)
+        local_dataset.Tables(Table_checked_list_table_name).Rows.Clear()
+        local_dataset.Tables(Table_Repair_Result_table_name).Rows.Clear()
+        Dim main_form As Form1 = Global.Adware_Removal_Tool_by_DORMEVAN.My.MyProject.Forms.Form1
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        main_form.Show()
+
+        ' With nothing ticked, Clean asks nothing and the report stays empty.
+        main_form.Button_Clean.PerformClick()
+        Dim waited As Stopwatch = Stopwatch.StartNew()
+        While Not main_form.Button_Finish.Enabled AndAlso waited.Elapsed.TotalSeconds < 30
+            Application.DoEvents()
+        End While
+
+        Assert.Equal("Not Found - Click on 'Finish' button", main_form.Label_Finish_Msg.Text)
+        Assert.True(IO.File.Exists(cleaner))
+        Assert.Equal(cleaner, Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", "Schedule_for_cleaning", Nothing))
+        main_form.Dispose()
+    End Sub
 End Class

@@ -88,7 +88,7 @@ Public Class Repair_Tests
         If IO.File.Exists(cleansched_file_fullname) Then IO.File.Delete(cleansched_file_fullname)
         Dim locked_file As String = Make_File("x", "APPDATA", "zqdemoadware_locked.dat")
         Dim locked_folder As String = Path_In("ProgramFiles", "ZqDemoLocked")
-        Dim locked_inner_file As String = Make_File("x", "ProgramFiles", "ZqDemoLocked", "Data", "locked.dat")
+        Dim locked_inner_file As String = Make_File("x", "ProgramFiles", "ZqDemoLocked", "locked.dat")
         Dim free_file As String = Make_File("x", "ProgramFiles", "ZqDemoLocked", "free.dat")
         Dim free_folder As String = IO.Path.GetDirectoryName(Make_File("x", "ProgramFiles", "ZqDemoLocked", "Cache", "cache.dat"))
         Change_Attributes("+i", locked_file, locked_inner_file)
@@ -104,6 +104,23 @@ Public Class Repair_Tests
         Finally
             Change_Attributes("-i", locked_file, locked_inner_file)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub The_folder_sweep_lists_subfolders_parents_first_and_leaves_out_exclusions()
+        Dim sweep_folder As String = Path_In("ProgramFiles", "ZqDemoSweep")
+        For Each folder_parts As String() In {New String() {"Cache", "Old"}, New String() {"ZqKeep", "Inner"}, New String() {"Logs"}}
+            IO.Directory.CreateDirectory(Path_In(sweep_folder, folder_parts))
+        Next
+
+        Find_Folders.Find_Folder_Now(sweep_folder, "*", List_Name_exception_for_system, True, False)
+        Dim found As List(Of String) = folderfoundfullpath.Select(Function(folder) Normalized(folder).Substring(Normalized(sweep_folder).Length)).ToList
+        Assert.Equal(3, found.Count)
+        Assert.True(found.IndexOf("/Cache") < found.IndexOf("/Cache/Old"))
+        Assert.Contains("/Logs", found)
+
+        Find_Folders.Find_Folder_Now(sweep_folder, "logs", List_Name_exception_for_system, False, True)
+        Assert.Equal({Path_In(sweep_folder, "Logs")}, folderfoundfullpath.Select(AddressOf Normalized))
     End Sub
 
     ''' <summary>

@@ -38,7 +38,7 @@ Module Sandbox
 
             Dim server As Net.Sockets.TcpListener = UpdateServer.UpdateServer.Start(0, Definitions_File)
             Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & CType(server.LocalEndpoint, Net.IPEndPoint).Port)
-            Database.Main()
+            Load_Definitions()
             Root = folder
         End SyncLock
     End Sub
@@ -114,18 +114,25 @@ Module Sandbox
     End Function
 
     ''' <summary>
-    ''' Readies a scan as if the program had just started on the sandbox as it is now: the lists
-    ''' of the downloaded definitions are built afresh, as Database.Set_Arrays builds them at
-    ''' start, so that they hold the locations the test made. Then the scan results and the scan
-    ''' state are emptied, and Startup.Main readies the scan as Button_Scan does.
+    ''' Downloads and loads the definitions over empty lists, as the update worker does when the
+    ''' program starts.
+    ''' </summary>
+    Public Sub Load_Definitions()
+        For Each field As Reflection.FieldInfo In GetType(Database).GetFields()
+            If field.Name.StartsWith("List_") Then CType(field.GetValue(Nothing), IList).Clear()
+        Next
+        Update_Status_Count = 0
+        Database.Main()
+    End Sub
+
+    ''' <summary>
+    ''' Readies a scan as if the program had just started on the sandbox as it is now, so that the
+    ''' definitions' locations are those the test made; then Startup.Main readies the scan as
+    ''' Button_Scan does.
     ''' </summary>
     Public Sub New_Scan(ByVal advanced As Boolean)
         Ready()
-        For Each field As Reflection.FieldInfo In GetType(Database).GetFields()
-            If TypeOf field.GetValue(Nothing) Is IList AndAlso field.Name.StartsWith("List_") Then CType(field.GetValue(Nothing), IList).Clear()
-        Next
-        Database.Set_Arrays()
-        local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Clear()
+        Load_Definitions()
         StatusOfCancel = False
         Advanced_Search_Status = advanced
         Startup.Main()

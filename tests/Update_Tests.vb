@@ -5,8 +5,7 @@ Public Class Update_Tests
 
     <Fact>
     Public Sub Database_Main_fills_the_tables_and_lists_from_the_update_server()
-        Update_Status_Count = 0
-        Database.Main()
+        Load_Definitions()
 
         Assert.Equal(4, Update_Status_Count)
         Assert.Equal("2026.12.15", DB_Version)
