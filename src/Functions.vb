@@ -240,31 +240,26 @@ Module Functions
     End Sub
 
     ''' <summary>
-    ''' The path of a location written as in the location table ("VARIABLE--&gt;&gt;rest of the
-    ''' path"), or Nothing when the variable is unset or the path holds an exclusion.
+    ''' Lists each location of the entries ("name&lt;split&gt;VARIABLE--&gt;&gt;rest of the path", as
+    ''' the location table writes them) that exists, unless its path holds an exclusion.
     ''' </summary>
-    Private Function Direct_Location(ByVal location As String) As String
-        Dim folder As String = Environment.GetEnvironmentVariable(LeftOf(location, "-->>"))
-        If folder = Nothing Then Return Nothing
-        Dim full_path As String = folder & "\" & RightOf(location, "-->>")
-        If Is_Excluded(full_path, List_Name_exception_for_system) Then Return Nothing
-        Return full_path
-    End Function
-
-    Public Sub Action_direct_file_finder()
-        For Each entry As String In List_Name_direct_file_finder
+    Private Sub Direct_Finder(ByVal entries As List(Of String), ByVal Type As String, ByVal exists As Func(Of String, Boolean))
+        For Each entry As String In entries
             If StatusOfCancel Then Exit Sub
-            Dim full_path As String = Direct_Location(RightOf(entry, "<split>"))
-            If full_path <> Nothing AndAlso My.Computer.FileSystem.FileExists(full_path) Then Add_Scan_Result(LeftOf(entry, "<split>"), "File", full_path)
+            Dim location As String = RightOf(entry, "<split>")
+            Dim folder As String = Environment.GetEnvironmentVariable(LeftOf(location, "-->>"))
+            If folder = Nothing Then Continue For
+            Dim full_path As String = folder & "\" & RightOf(location, "-->>")
+            If exists(full_path) AndAlso Not Is_Excluded(full_path, List_Name_exception_for_system) Then Add_Scan_Result(LeftOf(entry, "<split>"), Type, full_path)
         Next
     End Sub
 
+    Public Sub Action_direct_file_finder()
+        Direct_Finder(List_Name_direct_file_finder, "File", AddressOf My.Computer.FileSystem.FileExists)
+    End Sub
+
     Public Sub Action_direct_folder_finder()
-        For Each entry As String In List_Name_direct_folder_finder
-            If StatusOfCancel Then Exit Sub
-            Dim full_path As String = Direct_Location(RightOf(entry, "<split>"))
-            If full_path <> Nothing AndAlso My.Computer.FileSystem.DirectoryExists(full_path) Then Add_Scan_Result(LeftOf(entry, "<split>"), "Folder", full_path)
-        Next
+        Direct_Finder(List_Name_direct_folder_finder, "Folder", AddressOf My.Computer.FileSystem.DirectoryExists)
     End Sub
 
     ''' <summary>

@@ -4,6 +4,8 @@ Module Startup
     ''' cleaning schedule, and the uninstall removes it.
     ''' </summary>
     Public Home_Directory As String = Environment.GetEnvironmentVariable("ProgramData") & "\Adware Removal Tool by DORMEVAN"
+    ' Reports.vb appends file names to it, so it ends with a separator: the platform's own, since the
+    ' Logs buttons quote it for Explorer and a "\" before the closing quote would escape it.
     Public Report_Directory_Path As String = Home_Directory & "\Reports" & IO.Path.DirectorySeparatorChar
     Public Backup_Directory_Path As String = Home_Directory & "\Quarantine"
     Public cleansched_file_fullname As String = Home_Directory & "\cleansched.txt"
