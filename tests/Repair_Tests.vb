@@ -59,7 +59,7 @@ Public Class Repair_Tests
         Next
         Assert.Equal(7, report.Count)
         Assert.False(IO.File.Exists(adware_file) OrElse IO.Directory.Exists(adware_folder) OrElse IO.File.Exists(preferences))
-        Assert.False(Registry_Key_Exists(Microsoft.Win32.Registry.CurrentUser, "Software\ZqDemoRepair"))
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ZqDemoRepair"))
         Assert.Null(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Run", "ZqDemoRepairUpdater", Nothing))
         Dim repaired_shortcut As WScript_Shortcut = New WScript_Shell().CreateShortcut(shortcut_path)
         Assert.Equal(target, repaired_shortcut.TargetPath)

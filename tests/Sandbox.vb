@@ -4,8 +4,7 @@
 ''' One sandbox for the whole test run: the Windows folders the program reads from environment
 ''' variables, Mono's HKEY_LOCAL_MACHINE (in MONO_REGISTRY_PATH; tests.runsettings moves
 ''' HKEY_CURRENT_USER by HOME), the keys OScheck reads, and the update server stand-in reached through
-''' http_proxy. The definitions are downloaded once, through Database.Main as the update worker runs
-''' it.
+''' http_proxy, from which Database.Main loads the definitions as the update worker does.
 ''' </summary>
 Module Sandbox
     Public Root As String
@@ -85,10 +84,6 @@ Module Sandbox
             key.SetValue(value_name, value_data)
         End Using
     End Sub
-
-    Public Function Registry_Key_Exists(ByVal root_key As Microsoft.Win32.RegistryKey, ByVal key_path As String) As Boolean
-        Return root_key.OpenSubKey(key_path) IsNot Nothing
-    End Function
 
     ''' <summary>
     ''' The program joins paths with backslashes, which Mono's IO reads as separators; this makes a

@@ -6,17 +6,14 @@ Public Class Scan_Tests
     End Sub
 
     ''' <summary>
-    ''' The stages in the order Worker_for_form1_DoWork runs them.
+    ''' Runs the scan as Worker_for_form1 does: raises its DoWork, which Form1 handles, on this
+    ''' thread. The completed handler, which always ends in a message box, is left out.
     ''' </summary>
-    Private Sub Run_Scan_Stages()
-        Action_file_search()
-        Action_direct_file_finder()
-        Action_folder_search()
-        Action_direct_folder_finder()
-        Action_Shortcut_Find()
-        Action_direct_regkey_finder()
-        Action_Registry_search()
-        Action_brow_search()
+    Private Sub Run_Scan_Worker()
+        Using form As New Form1
+            GetType(ComponentModel.BackgroundWorker).GetMethod("OnDoWork", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                .Invoke(form.Worker_for_form1, {New ComponentModel.DoWorkEventArgs(Nothing)})
+        End Using
     End Sub
 
     Private Function Row(ByVal type As String, ByVal full_path As String) As String
@@ -49,7 +46,7 @@ Public Class Scan_Tests
         Registry_Set("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\{5E5E0000-AAAA-4BBB-8CCC-000000000001}", "DisplayName", "ZqDemoAdware Uninstaller")
 
         New_Scan(False)
-        Run_Scan_Stages()
+        Run_Scan_Worker()
 
         Dim rows As List(Of String) = Scan_Rows().Select(Function(found) found.ToLower).ToList
         For Each expected As String In {Row("File", common_file), Row("File", junk_file), Row("File", system_file), Row("File", direct_file), _
@@ -76,7 +73,7 @@ Public Class Scan_Tests
         Registry_Set("HKEY_CURRENT_USER\Software\Microsoft\Internet Explorer\Main", "Search Page", "http://www.example.com")
 
         New_Scan(False)
-        Run_Scan_Stages()
+        Run_Scan_Worker()
 
         Dim rows As List(Of String) = Scan_Rows().Select(Function(found) found.ToLower).ToList
         Assert.Contains(Normalized(Row("File", substring_file)).ToLower, rows)
@@ -98,14 +95,14 @@ Public Class Scan_Tests
                                      "zqdemoadware|registry key|hkey_current_user/software/zqvendor <regkey:> zqdemoadware"}
 
         New_Scan(False)
-        Run_Scan_Stages()
+        Run_Scan_Worker()
         Dim rows As List(Of String) = Scan_Rows().Select(Function(found) found.ToLower).ToList
         For Each deep_row As String In deep_rows
             Assert.DoesNotContain(deep_row, rows)
         Next
 
         New_Scan(True)
-        Run_Scan_Stages()
+        Run_Scan_Worker()
         rows = Scan_Rows().Select(Function(found) found.ToLower).ToList
         For Each deep_row As String In deep_rows
             Assert.Contains(deep_row, rows)
@@ -137,8 +134,16 @@ Public Class Scan_Tests
         Shortcut("Cancelled.lnk", Url)
 
         New_Scan(True)
+        ' The Stop button sets the flag while a stage runs; each stage then stops.
         StatusOfCancel = True
-        Run_Scan_Stages()
+        Action_file_search()
+        Action_direct_file_finder()
+        Action_folder_search()
+        Action_direct_folder_finder()
+        Action_Shortcut_Find()
+        Action_direct_regkey_finder()
+        Action_Registry_search()
+        Action_brow_search()
         StatusOfCancel = False
 
         Assert.Empty(Scan_Rows())
