@@ -23,6 +23,7 @@ Public Class Form_Tests
             Assert.Same(form.Panel_Agreement, Front_Panel(form))
             Assert.Contains("USER AGREEMENT", form.Panel_Agreement.Controls.OfType(Of RichTextBox).Single.Text)
 
+            ' The update starts on the panel's next paint; the form is disposed before it paints.
             form.Button_IAgree.PerformClick()
             Assert.Equal("1", Microsoft.Win32.Registry.GetValue(Tool_Key, "AgreementAccepted", Nothing))
             Assert.Same(form.Panel_version_update, Front_Panel(form))
