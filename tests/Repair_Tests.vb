@@ -19,11 +19,7 @@ Public Class Repair_Tests
             local_dataset.Tables(Table_checked_list_table_name).Rows.Add(checked_row)
         Next
         Repair_Process.main()
-        Dim report As New List(Of String)
-        For Each result As DataRow In local_dataset.Tables(Table_Repair_Result_table_name).Rows
-            report.Add(result(0).ToString & "|" & result(1).ToString & "|" & Normalized(result(2).ToString))
-        Next
-        Return report
+        Return Table_Rows(Table_Repair_Result_table_name)
     End Function
 
     <Fact>

@@ -98,11 +98,11 @@ Module Sandbox
     End Function
 
     ''' <summary>
-    ''' The scan result rows as "Name|Type|Path", paths normalized.
+    ''' The rows of one of the program's tables as "column 0|column 1|path", paths normalized.
     ''' </summary>
-    Public Function Scan_Rows() As List(Of String)
+    Public Function Table_Rows(ByVal table_name As String) As List(Of String)
         Dim rows As New List(Of String)
-        For Each row As DataRow In local_dataset.Tables(Table_Scan_Result_Table_name).Rows
+        For Each row As DataRow In local_dataset.Tables(table_name).Rows
             rows.Add(row(0).ToString & "|" & row(1).ToString & "|" & Normalized(row(2).ToString))
         Next
         Return rows

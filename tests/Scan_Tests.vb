@@ -48,7 +48,7 @@ Public Class Scan_Tests
         New_Scan(False)
         Run_Scan_Worker()
 
-        Dim rows As List(Of String) = Scan_Rows().Select(Function(found) found.ToLower).ToList
+        Dim rows As List(Of String) = Table_Rows(Table_Scan_Result_Table_name).Select(Function(found) found.ToLower).ToList
         For Each expected As String In {Row("File", common_file), Row("File", junk_file), Row("File", system_file), Row("File", direct_file), _
                                         Row("Folder", program_folder), Row("Folder", direct_folder), _
                                         Row("Shortcut", shortcut_path & " <Target> " & Path_In("ProgramFiles", "Browser", "browser.exe")), _
@@ -75,7 +75,7 @@ Public Class Scan_Tests
         New_Scan(False)
         Run_Scan_Worker()
 
-        Dim rows As List(Of String) = Scan_Rows().Select(Function(found) found.ToLower).ToList
+        Dim rows As List(Of String) = Table_Rows(Table_Scan_Result_Table_name).Select(Function(found) found.ToLower).ToList
         Assert.Contains(Normalized(Row("File", substring_file)).ToLower, rows)
         Assert.Contains("zqdemoadware|registry key|hkey_current_user/software <regkey:> zqdemoadware2", rows)
         For Each path_not_found As String In {longer_system_file, longer_folder, clean_shortcut, bookmarks, "Search Page"}
@@ -96,14 +96,14 @@ Public Class Scan_Tests
 
         New_Scan(False)
         Run_Scan_Worker()
-        Dim rows As List(Of String) = Scan_Rows().Select(Function(found) found.ToLower).ToList
+        Dim rows As List(Of String) = Table_Rows(Table_Scan_Result_Table_name).Select(Function(found) found.ToLower).ToList
         For Each deep_row As String In deep_rows
             Assert.DoesNotContain(deep_row, rows)
         Next
 
         New_Scan(True)
         Run_Scan_Worker()
-        rows = Scan_Rows().Select(Function(found) found.ToLower).ToList
+        rows = Table_Rows(Table_Scan_Result_Table_name).Select(Function(found) found.ToLower).ToList
         For Each deep_row As String In deep_rows
             Assert.Contains(deep_row, rows)
         Next
@@ -123,7 +123,7 @@ Public Class Scan_Tests
         Action_direct_folder_finder()
         Action_direct_regkey_finder()
 
-        Assert.Empty(Scan_Rows())
+        Assert.Empty(Table_Rows(Table_Scan_Result_Table_name))
     End Sub
 
     <Fact>
@@ -146,6 +146,6 @@ Public Class Scan_Tests
         Action_brow_search()
         StatusOfCancel = False
 
-        Assert.Empty(Scan_Rows())
+        Assert.Empty(Table_Rows(Table_Scan_Result_Table_name))
     End Sub
 End Class
