@@ -179,6 +179,7 @@ Module Browsers
 
         End Try
         Try
+            If subKey IsNot Nothing Then subKey.Close()
         Catch ex1 As Exception
 
         End Try
@@ -238,7 +239,7 @@ Module Browsers
 
                 End Try
 
-
+                subKey.Close()
             End If
         Catch ex As Exception
 

@@ -300,6 +300,7 @@ Module Database
             End If
             HttpResp = HttpReq.GetResponse
             If StatusOfCancel Then
+                HttpResp.Close()
                 Exit Sub
             End If
             p_CurrentLocation = "Downloading Adware Definition"
@@ -485,7 +486,7 @@ Module Database
             List_Name_file0_plus_url.AddRange(List_Name_url)
 
             List_Name_folder0_plus_url.AddRange(List_Name_Folder0)
-            List_Name_folder0_plus_url.AddRange(List_Name_file0_plus_url)
+            List_Name_folder0_plus_url.AddRange(List_Name_url)
 
             List_Name_Common_for_files.AddRange(List_Name_file0)
             List_Name_Common_for_files.AddRange(List_Name_url)
@@ -807,6 +808,7 @@ Module Database
         Catch ex As Exception
             p_CurrentLocation = "Failed."
             Status = False
+            Throw
         End Try
 
         If Status Then
@@ -1037,11 +1039,14 @@ Module Database
                                         Main_Registry_Key = Registry.Users
                                 End Select
                                 If Main_Registry_Key IsNot Nothing Then
-                                    Dim registry_key1 As RegistryKey = Main_Registry_Key.OpenSubKey(second_last_registry_key, True)
-                                    If registry_key1 IsNot Nothing Then
-                                        temp_list_folder_path.Add(registry_key1)
-                                        Main_Registry_Key.Close()
-                                    End If
+                                    Try
+                                        Dim registry_key1 As RegistryKey = Main_Registry_Key.OpenSubKey(second_last_registry_key, True)
+                                        If registry_key1 IsNot Nothing Then
+                                            temp_list_folder_path.Add(registry_key1)
+                                            Main_Registry_Key.Close()
+                                        End If
+                                    Catch ex As Exception
+                                    End Try
                                 End If
 
                             End If

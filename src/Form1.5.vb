@@ -82,6 +82,9 @@ Partial Public Class Form1
         If StatusOfCancel = True Then
             MsgBox("The cleaning process has been stopped by user. Click on 'OK' to get result.", MsgBoxStyle.Exclamation)
         End If
+        If e.Error IsNot Nothing Then
+            MsgBox("The cleaning process couldn't finish: " & e.Error.Message & " Click on 'OK' to get result.", MsgBoxStyle.Exclamation)
+        End If
 
         Try
             Dim folder_count As Integer = local_dataset.Tables(Table_Repair_Result_table_name).Columns.Count
@@ -120,7 +123,7 @@ Partial Public Class Form1
         Label_Current_Status2.Text = "Finished"
         ProgressBar2.Value = 100
         Call Active_form1()
-        If items_left = True Then
+        If items_left = True AndAlso e.Error Is Nothing Then
             If Schedule_for_removal_found = True Then
                 Label_Current_Location2.Text = "Finished but reboot requre once. Click on 'Reboot' button"
                 Button_Finish.Text = "Reboot"
@@ -138,10 +141,12 @@ Partial Public Class Form1
             End If
 
 
-        Else
+        ElseIf e.Error Is Nothing Then
             Label_Finish_Msg.Text = "Not Found - Click on 'Finish' button"
             Label_Finish_Msg.ForeColor = Color.Green
-
+        Else
+            Label_Finish_Msg.Text = "Not Finished - Click on 'Finish' button"
+            Label_Finish_Msg.ForeColor = Color.Red
         End If
         ' Clears the state flags so FormClosing stops asking. Schedule_for_removal_found stays
         ' set, so closing still asks while a reboot is pending.
@@ -512,8 +517,7 @@ Partial Public Class Form1
         Panel_version_update.Visible = False
         Timer_update.Stop()
         ' A complete definition update leaves Update_Status_Count at exactly 4. Any other count
-        ' disables scanning and closes the form. Close only starts closing, so the rest of this
-        ' handler still runs.
+        ' disables scanning and closes the form, and the rest of this handler is skipped.
         If Update_Status_Count <> 4 Then
             Button_Scan.Enabled = False
             Button_Logs.Enabled = False
@@ -522,6 +526,7 @@ Partial Public Class Form1
             Call Active_form1()
             MsgBox("Adware definition couldn't updated properly. Please close and run this Adware Removal Tool again.", MsgBoxStyle.Exclamation)
             Me.Close()
+            Exit Sub
         End If
         Me.Text = "Adware Removal Tool by DORMEVAN - v" & App_Version
         Me.Label_App_Version.Text = "Application Version: " & App_Version
@@ -536,10 +541,8 @@ Partial Public Class Form1
         ' If no server version was read, the server was not reached, and the form closes after the
         ' message.
         If App_Version_on_server <> Nothing Then
-            ' Both versions have their dots removed and are then compared as text, not as numbers.
-            ' For example, "2.1.0" becomes "210" and "2.0.9" becomes "209", and "210" > "209"
-            ' shows the server copy as newer.
-            If App_Version_on_server.Replace(".", "") > Application.ProductVersion.Replace(".", "") Then
+            ' Both versions are compared part by part as numbers, so "1.10.0" is newer than "1.9.0".
+            If New Version(App_Version_on_server) > New Version(Application.ProductVersion) Then
                 Call Active_form1()
                 Dim msg = MsgBox("Currently you're using an outdated version of Adware Removal Tool, click on [Yes] button to get Adware Removal Tool's downlod page where you can download the latest version: " + App_Version_on_server + ". OR click on [NO] button to use current version. [Adware definition has been successfully updated from server]", MsgBoxStyle.YesNo)
                 If msg = MsgBoxResult.Yes Then
@@ -613,15 +616,15 @@ Partial Public Class Form1
                 For i As Integer = 0 To ListView_Cleaning_Report.Items.Count - 1
                     ' Each row is written as "col0 ->> col1 ->> col2" followed by a newline.
                     Dim record_writing = ListView_Cleaning_Report.Items(i).SubItems(0).Text & " ->> " & ListView_Cleaning_Report.Items(i).SubItems(1).Text & " ->> " & ListView_Cleaning_Report.Items(i).SubItems(2).Text & vbNewLine
-                    ' Each row is appended to the file. If the user picks an existing file, the
-                    ' report is added after its old content instead of replacing it.
-                    My.Computer.FileSystem.WriteAllText(fl.FileName, record_writing, True)
+                    ' The first row replaces an existing file's content and the others are
+                    ' appended to it.
+                    My.Computer.FileSystem.WriteAllText(fl.FileName, record_writing, i > 0)
 
                 Next
                 If My.Computer.FileSystem.FileExists(fl.FileName) Then MsgBox("Sucessfully Saved : " + fl.FileName)
             End If
         Catch ex As Exception
-
+            MsgBox("Couldn't save the result: " + ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 

@@ -25,13 +25,14 @@ Partial Public Class Form1
             If ab.ShowDialog() = DialogResult.OK Then
                 For i As Integer = 0 To ListResults.Items.Count - 1
                     Dim bd As String = ListResults.Items(i).SubItems(0).Text + " ->> " + ListResults.Items(i).SubItems(1).Text + " ->> " + ListResults.Items(i).SubItems(2).Text + vbNewLine
-                    My.Computer.FileSystem.WriteAllText(ab.FileName, bd, True)
+                    My.Computer.FileSystem.WriteAllText(ab.FileName, bd, i > 0)
                 Next
             End If
             If My.Computer.FileSystem.FileExists(ab.FileName) Then
                 MsgBox("Sucessfully Saved: " + ab.FileName)
             End If
         Catch ex As Exception
+            MsgBox("Couldn't save the result: " + ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 

@@ -75,7 +75,10 @@ Module Functions
         Try
             Dim p As Process() = Process.GetProcessesByName(processname)
             Array.ForEach(Of Process)(p, (Sub(p1 As Process)
-                                              p1.Kill()
+                                              Try
+                                                  p1.Kill()
+                                              Catch ex As Exception
+                                              End Try
                                           End Sub))
         Catch ex As Exception
         End Try
@@ -123,7 +126,10 @@ Module Functions
         Try
             Dim myProcessArray As Process() = Process.GetProcessesByName(processName)
             For Each myProcess As Process In myProcessArray
-                myProcess.Kill()
+                Try
+                    myProcess.Kill()
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try

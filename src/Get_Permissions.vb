@@ -6,11 +6,7 @@ Module Get_Permissions
             wait_until_finished("subinacl")
             Shell("subinacl.exe /file=directoriesonly " + folder_paths + " /grant=administrators=f", vbHide)
             wait_until_finished("subinacl")
-            Shell("subinacl.exe /file=directoriesonly " + folder_paths + " /grant=users=f", vbHide)
-            wait_until_finished("subinacl")
             Shell("subinacl.exe /file=directoriesonly " + folder_paths + " /grant=system=f", vbHide)
-            wait_until_finished("subinacl")
-            Shell("subinacl.exe /file=directoriesonly " + folder_paths + " /grant=everyone=f", vbHide)
             wait_until_finished("subinacl")
             Shell("subinacl.exe /file=directoriesonly " + folder_paths + " /grant=" + Environment.UserName + "=f", vbHide)
             wait_until_finished("subinacl")
@@ -22,11 +18,7 @@ Module Get_Permissions
         wait_until_finished("subinacl")
         Shell("subinacl.exe /subdirectories=directoriesonly " + folder_paths + " /grant=administrators=f", vbHide)
         wait_until_finished("subinacl")
-        Shell("subinacl.exe /subdirectories=directoriesonly " + folder_paths + " /grant=users=f", vbHide)
-        wait_until_finished("subinacl")
         Shell("subinacl.exe /subdirectories=directoriesonly " + folder_paths + " /grant=system=f", vbHide)
-        wait_until_finished("subinacl")
-        Shell("subinacl.exe /subdirectories=directoriesonly " + folder_paths + " /grant=everyone=f", vbHide)
         wait_until_finished("subinacl")
         Shell("subinacl.exe /subdirectories=directoriesonly " + folder_paths + " /grant=" + Environment.UserName + "=f", vbHide)
         wait_until_finished("subinacl")
@@ -39,11 +31,7 @@ Module Get_Permissions
             wait_until_finished("subinacl")
             Shell("subinacl.exe /file " + file_paths + " /grant=administrators=f", vbHide)
             wait_until_finished("subinacl")
-            Shell("subinacl.exe /file " + file_paths + " /grant=users=f", vbHide)
-            wait_until_finished("subinacl")
             Shell("subinacl.exe /file " + file_paths + " /grant=system=f", vbHide)
-            wait_until_finished("subinacl")
-            Shell("subinacl.exe /file " + file_paths + " /grant=everyone=f", vbHide)
             wait_until_finished("subinacl")
             Shell("subinacl.exe /file " + file_paths + " /grant=" + Environment.UserName + "=f", vbHide)
             wait_until_finished("subinacl")
@@ -56,11 +44,7 @@ Module Get_Permissions
         wait_until_finished("subinacl")
         Shell("subinacl.exe /subkeyreg " + registry_paths + " /grant=administrators=f", vbHide)
         wait_until_finished("subinacl")
-        Shell("subinacl.exe /subkeyreg " + registry_paths + " /grant=users=f", vbHide)
-        wait_until_finished("subinacl")
         Shell("subinacl.exe /subkeyreg " + registry_paths + " /grant=system=f", vbHide)
-        wait_until_finished("subinacl")
-        Shell("subinacl.exe /subkeyreg " + registry_paths + " /grant=everyone=f", vbHide)
         wait_until_finished("subinacl")
         Shell("subinacl.exe /subkeyreg " + registry_paths + " /grant=" + Environment.UserName + "=f", vbHide)
         wait_until_finished("subinacl")
@@ -122,7 +106,10 @@ Module Get_Permissions
                         Try
                             Dim myProcessArray As Process() = Process.GetProcessesByName(B.ProcessName.ToString)
                             For Each myProcess As Process In myProcessArray
-                                myProcess.Kill()
+                                Try
+                                    myProcess.Kill()
+                                Catch ex As Exception
+                                End Try
                             Next
                         Catch ex As Exception
                         End Try

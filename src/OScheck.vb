@@ -17,6 +17,7 @@ Module OScheck
 
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\Microsoft\\Windows NT\\CurrentVersion")
             If regKey IsNot Nothing Then result = CStr(regKey.GetValue("productname"))
+            If regKey IsNot Nothing Then regKey.Close()
 
             Return result
 

@@ -480,7 +480,7 @@ Module Repair_Process
             End Try
             Try
                 If IO.Directory.Exists(dirpath) = True Then
-                    Delete_file_by_DOS(dirpath)
+                    Delete_directory_by_DOS(dirpath)
                 End If
             Catch ex As Exception
             End Try
@@ -846,7 +846,7 @@ Module Repair_Process
         Find_Files.main(FolderPath, "*.exe", List_Name_exception_for_system, True)
         For Each File_file As String In Find_Files.file_found_file_name
             Try
-                Kill_Process_If_Contains(LeftOf(File_file, "."))
+                Kill_Process_If_Contains(IO.Path.GetFileNameWithoutExtension(File_file))
             Catch ex As Exception
 
             End Try
@@ -1028,9 +1028,9 @@ Module Repair_Process
         Dim fullfilepath As String = """" + file_path + """"
         Try
             ' Shell returns without waiting for cmd to finish, so the file may still exist when
-            ' the caller checks right after this call. /F also removes read-only files, /A matches
-            ' every attribute, and /S extends the match into subfolders.
-            Shell("cmd.exe /c Del /F /S /Q /A " + fullfilepath, AppWinStyle.Hide)
+            ' the caller checks right after this call. /F also removes read-only files and /A
+            ' matches every attribute.
+            Shell("cmd.exe /c Del /F /Q /A " + fullfilepath, AppWinStyle.Hide)
         Catch ex As Exception
         End Try
     End Sub
@@ -1065,10 +1065,13 @@ Module Repair_Process
         Dim p1 As Process
         Try
             ' GetProcessesByName needs the exact name without ".exe" and returns every instance.
-            ' One failed Kill stops the remaining instances from being tried.
+            ' A failed Kill does not stop the remaining instances from being tried.
             killproc = Process.GetProcessesByName(processname.ToString)
             For Each p1 In killproc
-                p1.Kill()
+                Try
+                    p1.Kill()
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try

@@ -57,8 +57,8 @@ Module SearchEngine_for_brow
 
             Try
 
-                ' One Try covers the whole file loop, so a failed listing or read skips the rest
-                ' of this folder's files. Its subfolders are still queued below.
+                ' A failed listing skips this folder's files, and a file that can't be read is
+                ' skipped alone. The subfolders are still queued below.
                 folders = Directory.GetFiles(Browser_Path, RegRule)
 
                 Dim f As Integer
@@ -70,7 +70,12 @@ Module SearchEngine_for_brow
                     p_CurrentLocation = folders(f)
                     Dim short1 As String = Path.GetFileName(p_CurrentLocation)
                     ' The whole file is read into memory and matched as one string.
-                    Dim wholeText As String = File.ReadAllText(folders(f))
+                    Dim wholeText As String = Nothing
+                    Try
+                        wholeText = File.ReadAllText(folders(f))
+                    Catch ex As Exception
+                        Continue For
+                    End Try
                     scanned_counting = scanned_counting + 1
                     ' Test if wholeText contains the filters
                     For Each find_what As String In searchFilters

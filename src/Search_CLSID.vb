@@ -22,7 +22,7 @@ Module Search_CLSID
         ' The status header is set before any work, so it shows even when the key has no subkeys.
         p_Current_Status = Display_String
         If key Is Nothing Then
-            End
+            Exit Sub
         Else
             ' Matches are collected here and appended to Add_Keywords in one step after the loop.
             Dim Temp_list As New List(Of String)
@@ -30,6 +30,7 @@ Module Search_CLSID
             ' Do recursive registry traversing here:
             Dim subkeyName As String
             For Each subkeyName In key.GetSubKeyNames()
+                If StatusOfCancel Then Exit For
                 Dim Temp_Key As RegistryKey = Nothing
                 Dim Temp_str As String = Nothing
                 Try
@@ -49,6 +50,7 @@ Module Search_CLSID
                         ' use. For example, name "Bar" found under subkey "X" gives "Bar<split>X".
                         Temp_list.Add(Temp_str & "<split>" & subkeyName)
                     End If
+                    Temp_Key.Close()
                 End If
             Next
             If Temp_list.Count = 0 Then
@@ -349,6 +351,7 @@ Module Search_CLSID
 
             If Not skipKeys Then
                 For Each subkeyName As String In key.GetSubKeyNames()
+                    If StatusOfCancel Then Exit For
                     ' "<all>" descends into every subkey. Otherwise only a subkey whose name
                     ' equals My_Key_Name is entered, at every depth, so deeper levels are reached
                     ' only through subkeys with that same name.

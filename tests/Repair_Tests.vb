@@ -25,7 +25,11 @@ Public Class Repair_Tests
     <Fact>
     Public Sub The_repair_removes_each_ticked_kind_and_puts_the_defaults_back()
         Dim adware_file As String = Make_File("x", "APPDATA", "zqdemoadware_repair.dat")
-        Dim adware_folder As String = IO.Path.GetDirectoryName(Make_File("x", "ProgramFiles", "ZqDemoRepair", "bin", "zqdemorepair_main.exe"))
+        Dim adware_folder As String = IO.Path.GetDirectoryName(Make_File("x", "ProgramFiles", "ZqDemoRepair", "bin", "zqdemorepair.main.exe"))
+        ' A running program whose name holds only the text before the exe's first dot is left alone.
+        Dim other_program As String = IO.Path.Combine(IO.Path.GetTempPath(), "zqdemorepairrun")
+        IO.File.Copy("/bin/sleep", other_program, True)
+        Dim other_process As Process = Process.Start(other_program, "60")
         Dim preferences As String = Make_File(Url, "LOCALAPPDATA", "Google", "Chrome", "User Data", "Default", "Preferences")
         Dim target As String = Path_In("ProgramFiles", "Browser", "browser.exe")
         Dim shortcut_path As String = Path_In("USERPROFILE", "Desktop", "Repair.lnk")
@@ -54,6 +58,8 @@ Public Class Repair_Tests
             Assert.Contains(Normalized(expected), report)
         Next
         Assert.Equal(7, report.Count)
+        Assert.False(other_process.HasExited)
+        other_process.Kill()
         Assert.False(IO.File.Exists(adware_file) OrElse IO.Directory.Exists(adware_folder) OrElse IO.File.Exists(preferences))
         Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ZqDemoRepair"))
         Assert.Null(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Run", "ZqDemoRepairUpdater", Nothing))

@@ -111,6 +111,25 @@ Public Class Scan_Tests
     End Sub
 
     <Fact>
+    Public Sub A_browser_file_that_cannot_be_read_hides_no_other_file_of_its_folder()
+        Dim profile As String = Path_In(Root, "ZqDemo Profile")
+        Dim locks As New List(Of IO.FileStream)
+        New_Scan(False)
+        Try
+            For i As Integer = 1 To 5
+                Make_File(Url, profile, "prefs" & i & ".js")
+                locks.Add(New IO.FileStream(Make_File("x", profile, "locked" & i & ".js"), IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None))
+            Next
+            SearchEngine_for_brow.main("ZqDemoAdware <name> Mozilla Firefox <path> " & profile & " <file_name> *.js <action> delete", List_Name_url, List_Name_exception_for_system, True, False)
+        Finally
+            locks.ForEach(Sub(locked) locked.Dispose())
+            IO.Directory.Delete(profile, True)
+        End Try
+
+        Assert.Equal(5, Table_Rows(Table_Scan_Result_Table_name).Count)
+    End Sub
+
+    <Fact>
     Public Sub Direct_finders_list_nothing_where_the_named_location_is_missing()
         Dim direct_file As String = Path_In("APPDATA", "ZqDemo Media", "settings.ini")
         If IO.File.Exists(direct_file) Then IO.File.Delete(direct_file)
