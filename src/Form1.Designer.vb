@@ -163,7 +163,7 @@ Partial Public Class Form1
     ''' This field is Private despite being declared with Dim at class level, and it starts False
     ''' for every new form.
     ''' </summary>
-    Dim Update_checkbox As Boolean = False
+    Dim Update_requested As Boolean = False
     ''' <summary>
     ''' The stopwatch is created stopped, and Elapsed stays zero until Start is called. Start
     ''' carries on from the time already accumulated, so a second run needs Restart or Reset, or it

@@ -20,16 +20,16 @@ Partial Public Class Form1
 
     Private Sub LinkLabel_Save_Scan_logs_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel_Save_Scan_logs.LinkClicked
         Try
-            Dim ab As New SaveFileDialog
-            ab.Filter = "TXT Files (*.txt*)|*.txt"
-            If ab.ShowDialog() = DialogResult.OK Then
+            Dim save_dialog As New SaveFileDialog
+            save_dialog.Filter = "TXT Files (*.txt*)|*.txt"
+            If save_dialog.ShowDialog() = DialogResult.OK Then
                 For i As Integer = 0 To ListResults.Items.Count - 1
-                    Dim bd As String = ListResults.Items(i).SubItems(0).Text + " ->> " + ListResults.Items(i).SubItems(1).Text + " ->> " + ListResults.Items(i).SubItems(2).Text + vbNewLine
-                    My.Computer.FileSystem.WriteAllText(ab.FileName, bd, i > 0)
+                    Dim record_writing As String = ListResults.Items(i).SubItems(0).Text + " ->> " + ListResults.Items(i).SubItems(1).Text + " ->> " + ListResults.Items(i).SubItems(2).Text + vbNewLine
+                    My.Computer.FileSystem.WriteAllText(save_dialog.FileName, record_writing, i > 0)
                 Next
             End If
-            If My.Computer.FileSystem.FileExists(ab.FileName) Then
-                MsgBox("Sucessfully Saved: " + ab.FileName)
+            If My.Computer.FileSystem.FileExists(save_dialog.FileName) Then
+                MsgBox("Sucessfully Saved: " + save_dialog.FileName)
             End If
         Catch ex As Exception
             MsgBox("Couldn't save the result: " + ex.Message, MsgBoxStyle.Exclamation)

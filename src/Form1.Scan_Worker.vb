@@ -62,8 +62,8 @@ Partial Public Class Form1
     Private Sub Worker_for_form1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Worker_for_form1.RunWorkerCompleted
 
         'Here code for, when process or searching has been completed. All variables, lables, label.text and message box, are defined here.
-        Dim Elapsed_time_String As String = ("Elapsed time: ")
-        Dim system_startup_message_finish As String = ("The scan has been successfully finished. ")
+        Dim Elapsed_time_String As String = "Elapsed time: "
+        Dim system_startup_message_finish As String = "The scan has been successfully finished. "
 
         p_Stopwatch.Stop()
         ' ElapsedMilliseconds must fit in an Integer, about 24.8 days, or the conversion throws.
@@ -85,21 +85,20 @@ Partial Public Class Form1
 
         Try
             Dim ColumnCount As Integer = local_dataset.Tables(Table_Scan_Result_Table_name).Columns.Count
-            Dim I_Column As Integer
-            Dim i_rows As Integer
+            Dim row_index As Integer
+            Dim column_index As Integer
 
-            ' I_Column walks the rows and i_rows walks the columns of each row.
-            For I_Column = 0 To local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Count - 1
+            For row_index = 0 To local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Count - 1
                 Dim row(ColumnCount) As String
-                For i_rows = 0 To ColumnCount - 1
-                    row(i_rows) = local_dataset.Tables(Table_Scan_Result_Table_name).Rows(I_Column).Item(i_rows).ToString()
+                For column_index = 0 To ColumnCount - 1
+                    row(column_index) = local_dataset.Tables(Table_Scan_Result_Table_name).Rows(row_index).Item(column_index).ToString()
                 Next
                 Dim listviewadd As New ListViewItem(row)
                 ListResults.Items.Add(listviewadd)
                 ' The index matches the row only if ListResults was empty before this loop. Every
                 ' found item starts checked, so cleaning takes all of them unless the user unticks
                 ' some.
-                ListResults.Items(I_Column).Checked = True
+                ListResults.Items(row_index).Checked = True
                 ' Set only when at least one row exists. With zero rows it keeps whatever value it
                 ' had before this handler ran.
                 Scan_result_found = True
@@ -133,18 +132,15 @@ Partial Public Class Form1
             End If
 
             Active_form1()
-            ' 4096 is MsgBoxStyle.SystemModal, which keeps the box above other windows.
-            MsgBox(system_startup_message_finish & "Found: " & local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Count.ToString & " Object(s). Click on [OK] button for more options.", 4096)
+            ' SystemModal keeps the box above other windows.
+            MsgBox(system_startup_message_finish & "Found: " & local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Count.ToString & " Object(s). Click on [OK] button for more options.", MsgBoxStyle.SystemModal)
             Panel_Repairing.BringToFront()
         Else
             'This code is local user scan (for end user).
             LinkLabel_Save_Scan_logs.Visible = True
             Panel_Scan_Result.BringToFront()
             Active_form1()
-            MsgBox(system_startup_message_finish & "Found: " & local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Count.ToString & " Object(s). Click on [OK] button to get result then click on [Clean] button to start repair process.", 4096)
-        End If
-        If StatusOfCancel = True Then
-
+            MsgBox(system_startup_message_finish & "Found: " & local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Count.ToString & " Object(s). Click on [OK] button to get result then click on [Clean] button to start repair process.", MsgBoxStyle.SystemModal)
         End If
 
     End Sub

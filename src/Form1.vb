@@ -87,14 +87,14 @@ Partial Public Class Form1
         End If
 
         Try
-            Dim folder_count As Integer = local_dataset.Tables(Table_Repair_Result_table_name).Columns.Count
+            Dim column_count As Integer = local_dataset.Tables(Table_Repair_Result_table_name).Columns.Count
             ' Every repair result row is copied into the report list, and any row at all counts as
             ' an item.
             For i As Integer = 0 To local_dataset.Tables(Table_Repair_Result_table_name).Rows.Count - 1
-                ' VB array bounds are inclusive, so this holds folder_count + 1 strings. With 3
+                ' VB array bounds are inclusive, so this holds column_count + 1 strings. With 3
                 ' columns it has 4 slots, and the last one stays Nothing.
-                Dim row_string(folder_count) As String
-                For j As Integer = 0 To folder_count - 1
+                Dim row_string(column_count) As String
+                For j As Integer = 0 To column_count - 1
                     row_string(j) = local_dataset.Tables(Table_Repair_Result_table_name).Rows(i)(j).ToString
                     ' Any cell containing "fail", in any letter case, marks a reboot as needed.
                     ' Nothing in this handler clears the flag again.
@@ -242,12 +242,12 @@ Partial Public Class Form1
 
     End Sub
     ''' <summary>
-    ''' This does not start the update itself. It sets Update_checkbox, and the next Paint of
+    ''' This does not start the update itself. It sets Update_requested, and the next Paint of
     ''' Panel_version_update starts the update worker.
     ''' </summary>
     Private Sub start_updating()
         Me.Panel_Setting.BringToFront()
-        Update_checkbox = True
+        Update_requested = True
         Me.Panel_version_update.BringToFront()
 
     End Sub
@@ -316,13 +316,13 @@ Partial Public Class Form1
         ' Copies subitems 0..2 of each checked row into the checked-list table, which is the
         ' repair input. Each row needs at least three subitems. The table is not cleared here, so
         ' a second clean adds its rows to the earlier ones.
-        For Each row_value2 As ListViewItem In ListResults.CheckedItems
+        For Each checked_item As ListViewItem In ListResults.CheckedItems
 
-            Dim temp_list(2) As String
-            temp_list(0) = row_value2.SubItems(0).Text
-            temp_list(1) = row_value2.SubItems(1).Text
-            temp_list(2) = row_value2.SubItems(2).Text
-            local_dataset.Tables(Table_checked_list_table_name).Rows.Add(temp_list)
+            Dim checked_row(2) As String
+            checked_row(0) = checked_item.SubItems(0).Text
+            checked_row(1) = checked_item.SubItems(1).Text
+            checked_row(2) = checked_item.SubItems(2).Text
+            local_dataset.Tables(Table_checked_list_table_name).Rows.Add(checked_row)
         Next
         Timer2.Start()
         ' RunWorkerAsync throws if the worker is already running, so the call is guarded.
@@ -485,11 +485,11 @@ Partial Public Class Form1
 #Region "Checking for Update"
 
     ''' <summary>
-    ''' Paint fires repeatedly. Update_checkbox is cleared after the first start, so the update
+    ''' Paint fires repeatedly. Update_requested is cleared after the first start, so the update
     ''' worker starts only once per request.
     ''' </summary>
     Private Sub Panel_version_update_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel_version_update.Paint
-        If Update_checkbox = True Then
+        If Update_requested = True Then
             Button_Scan.Enabled = False
             Button_Logs.Enabled = False
             Button_FeedBack.Enabled = False
@@ -499,7 +499,7 @@ Partial Public Class Form1
             If Not Background_Worker_for_update.IsBusy Then
                 Background_Worker_for_update.RunWorkerAsync()
             End If
-            Update_checkbox = False
+            Update_requested = False
         End If
     End Sub
     Private Sub Background_Worker_for_update_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles Background_Worker_for_update.DoWork
@@ -610,18 +610,18 @@ Partial Public Class Form1
 
     Private Sub LinkLabel_Save_repair_logs_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel_Save_repair_logs.LinkClicked
         Try
-            Dim fl As New SaveFileDialog
-            fl.Filter = "TXT Files (*.txt*)|*.txt"
-            If fl.ShowDialog = DialogResult.OK Then
+            Dim save_dialog As New SaveFileDialog
+            save_dialog.Filter = "TXT Files (*.txt*)|*.txt"
+            If save_dialog.ShowDialog = DialogResult.OK Then
                 For i As Integer = 0 To ListView_Cleaning_Report.Items.Count - 1
                     ' Each row is written as "col0 ->> col1 ->> col2" followed by a newline.
                     Dim record_writing = ListView_Cleaning_Report.Items(i).SubItems(0).Text & " ->> " & ListView_Cleaning_Report.Items(i).SubItems(1).Text & " ->> " & ListView_Cleaning_Report.Items(i).SubItems(2).Text & vbNewLine
                     ' The first row replaces an existing file's content and the others are
                     ' appended to it.
-                    My.Computer.FileSystem.WriteAllText(fl.FileName, record_writing, i > 0)
+                    My.Computer.FileSystem.WriteAllText(save_dialog.FileName, record_writing, i > 0)
 
                 Next
-                If My.Computer.FileSystem.FileExists(fl.FileName) Then MsgBox("Sucessfully Saved : " + fl.FileName)
+                If My.Computer.FileSystem.FileExists(save_dialog.FileName) Then MsgBox("Sucessfully Saved : " + save_dialog.FileName)
             End If
         Catch ex As Exception
             MsgBox("Couldn't save the result: " + ex.Message, MsgBoxStyle.Exclamation)
