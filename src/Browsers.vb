@@ -85,7 +85,7 @@ Module Browsers
         Setvalue_Function_if_got_Empty("HKEY_CURRENT_USER\Software\Microsoft\Internet Explorer\Main", "Start Page Redirect Cache", "http://www.google.com", RegistryValueKind.String)
 
         'HKEY_CURRENT_USER\Software\WOW6432Node\Microsoft\Internet Explorer\Main if 64bit OS
-        If OScheck.Bit_Artchitechture.ToString() = "x64" Then
+        If OScheck.Bit_Artchitechture = "x64" Then
             'Start Page
             Setvalue_Function_if_got_Empty("HKEY_CURRENT_USER\Software\WOW6432Node\Microsoft\Internet Explorer\Main", "Start Page", "http://www.google.com", RegistryValueKind.String)
             'Search Page
@@ -106,7 +106,7 @@ Module Browsers
         Setvalue_Function_if_got_Empty("HKEY_LOCAL_MACHINE\SOFTWARE\Clients\StartMenuInternet\Google Chrome\shell\open\command", "", """" & chrome_programfile_path & "chrome.exe""", RegistryValueKind.String)
 
         ' WOW6432Node keys are only touched when the architecture check reports "x64".
-        If OScheck.Bit_Artchitechture.ToString() = "x64" Then
+        If OScheck.Bit_Artchitechture = "x64" Then
             'IE,FF,Chrome reset
             Setvalue_Function_if_got_Empty("HKEY_LOCAL_MACHINE\SOFTWARE\WOW6432Node\Clients\StartMenuInternet\Iexplore.exe\shell\open\command", "", """" & IE_programfile_path & "iexplore.exe""", RegistryValueKind.String)
             Setvalue_Function_if_got_Empty("HKEY_LOCAL_MACHINE\SOFTWARE\WOW6432Node\Clients\StartMenuInternet\firefox.exe\shell\open\command", "", """" & Firefox_programfile_path & "firefox.exe""", RegistryValueKind.String)
@@ -118,7 +118,7 @@ Module Browsers
         ' so the two always match.
         Set_SearchScope_if_got_Empty("HKEY_LOCAL_MACHINE\Software\Microsoft\Internet Explorer\SearchScopes", "DefaultScope", "{67C334C0-408D-4E6D-B5A7-0ADD6AFFA252}")
         Set_SearchScope_if_got_Empty("HKEY_CURRENT_USER\Software\Microsoft\Internet Explorer\SearchScopes", "DefaultScope", "{67C334C0-408D-4E6D-B5A7-0ADD6AFFA252}")
-        If OScheck.Bit_Artchitechture.ToString() = "x64" Then
+        If OScheck.Bit_Artchitechture = "x64" Then
             Set_SearchScope_if_got_Empty("HKEY_LOCAL_MACHINE\Software\WOW6432Node\Microsoft\Internet Explorer\SearchScopes", "DefaultScope", "{67C334C0-408D-4E6D-B5A7-0ADD6AFFA252}")
             Set_SearchScope_if_got_Empty("HKEY_CURRENT_USER\Software\WOW6432Node\Microsoft\Internet Explorer\SearchScopes", "DefaultScope", "{67C334C0-408D-4E6D-B5A7-0ADD6AFFA252}")
         End If

@@ -941,7 +941,7 @@ Module Database
                     End If
 
                     If My.Computer.FileSystem.DirectoryExists(_browser_path) Then
-                        item_path = _browser_path.ToString
+                        item_path = _browser_path
                     Else
                         item_path = Nothing
 

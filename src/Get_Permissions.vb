@@ -58,7 +58,7 @@ Module Get_Permissions
             Dim processes() As Process = System.Diagnostics.Process.GetProcesses
             Dim B As Process
             For Each B In processes
-                If B.ProcessName.ToLower.ToString.Contains(process_name) Then
+                If B.ProcessName.ToLower.Contains(process_name) Then
                     result = True
                     Exit For
                 End If
@@ -102,9 +102,9 @@ Module Get_Permissions
                 Dim processes() As Process = System.Diagnostics.Process.GetProcesses
                 Dim B As Process
                 For Each B In processes
-                    If B.ProcessName.ToLower.ToString.Contains(Process_Name.ToLower) Then
+                    If B.ProcessName.ToLower.Contains(Process_Name.ToLower) Then
                         Try
-                            Dim myProcessArray As Process() = Process.GetProcessesByName(B.ProcessName.ToString)
+                            Dim myProcessArray As Process() = Process.GetProcessesByName(B.ProcessName)
                             For Each myProcess As Process In myProcessArray
                                 Try
                                     myProcess.Kill()

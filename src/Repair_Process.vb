@@ -27,7 +27,7 @@ Module Repair_Process
             For Each proc1 As Process In Process.GetProcesses()
                 For Each String1 As String In list1
                     Try
-                        If proc1.ProcessName.ToLower.ToString.Contains(String1.ToLower) Then
+                        If proc1.ProcessName.ToLower.Contains(String1.ToLower) Then
                             killtask(proc1.ProcessName)
                         End If
                     Catch ex As Exception
@@ -867,7 +867,7 @@ Module Repair_Process
                 FlSecurity.RemoveAccessRule(ace)
             Next
 
-            FlSecurity.AddAccessRule(New Security.AccessControl.FileSystemAccessRule(Convert.ToString(domainName) & "\" & Convert.ToString(userName), _
+            FlSecurity.AddAccessRule(New Security.AccessControl.FileSystemAccessRule(domainName & "\" & userName, _
                                                                                      Security.AccessControl.FileSystemRights.FullControl, Security.AccessControl.AccessControlType.Allow))
             FlSecurity.AddAccessRule(New Security.AccessControl.FileSystemAccessRule("Authenticated Users", _
                                                                                      Security.AccessControl.FileSystemRights.Delete, Security.AccessControl.AccessControlType.Allow))
@@ -888,7 +888,7 @@ Module Repair_Process
                 dirSecurity.RemoveAccessRule(ace)
             Next
 
-            dirSecurity.AddAccessRule(New Security.AccessControl.FileSystemAccessRule(Convert.ToString(domainName) & "\" & Convert.ToString(userName), Security.AccessControl.FileSystemRights.FullControl, Security.AccessControl.AccessControlType.Allow))
+            dirSecurity.AddAccessRule(New Security.AccessControl.FileSystemAccessRule(domainName & "\" & userName, Security.AccessControl.FileSystemRights.FullControl, Security.AccessControl.AccessControlType.Allow))
             dirSecurity.AddAccessRule(New Security.AccessControl.FileSystemAccessRule("Authenticated Users", Security.AccessControl.FileSystemRights.Delete, Security.AccessControl.AccessControlType.Allow))
             dirSecurity.SetOwner(New Security.Principal.NTAccount(domainName, userName))
             System.IO.Directory.SetAccessControl(path, dirSecurity)
@@ -906,7 +906,7 @@ Module Repair_Process
                 rSecurity.RemoveAccessRule(ace)
             Next
 
-            rSecurity.AddAccessRule(New Security.AccessControl.RegistryAccessRule(Convert.ToString(domainName) & "\" & Convert.ToString(userName), Security.AccessControl.FileSystemRights.FullControl, Security.AccessControl.AccessControlType.Allow))
+            rSecurity.AddAccessRule(New Security.AccessControl.RegistryAccessRule(domainName & "\" & userName, Security.AccessControl.FileSystemRights.FullControl, Security.AccessControl.AccessControlType.Allow))
             rSecurity.AddAccessRule(New Security.AccessControl.RegistryAccessRule("Authenticated Users", Security.AccessControl.RegistryRights.Delete, Security.AccessControl.AccessControlType.Allow))
             rSecurity.SetOwner(New Security.Principal.NTAccount(domainName, userName))
             key.SetAccessControl(rSecurity)
@@ -1066,7 +1066,7 @@ Module Repair_Process
         Try
             ' GetProcessesByName needs the exact name without ".exe" and returns every instance.
             ' A failed Kill does not stop the remaining instances from being tried.
-            killproc = Process.GetProcessesByName(processname.ToString)
+            killproc = Process.GetProcessesByName(processname)
             For Each p1 In killproc
                 Try
                     p1.Kill()

@@ -23,9 +23,9 @@ Module Reports
             Write_text_to_a_file("", Scan_logs_file_fullname)
             Write_text_to_a_file("Adware Removal Tool " & Startup.App_Version, Scan_logs_file_fullname)
             Write_text_to_a_file("Time: " & Startup.date_n_time, Scan_logs_file_fullname)
-            Write_text_to_a_file("OS: " & OScheck.OS_version.ToString & " - " & OScheck.Bit_Artchitechture.ToString & " Bit", Scan_logs_file_fullname)
-            Write_text_to_a_file("Account Name: " & Environment.UserName.ToString, Scan_logs_file_fullname)
-            Write_text_to_a_file("Adware Definition: " & Startup.DB_Version.ToString, Scan_logs_file_fullname)
+            Write_text_to_a_file("OS: " & OScheck.OS_version.ToString & " - " & OScheck.Bit_Artchitechture & " Bit", Scan_logs_file_fullname)
+            Write_text_to_a_file("Account Name: " & Environment.UserName, Scan_logs_file_fullname)
+            Write_text_to_a_file("Adware Definition: " & Startup.DB_Version, Scan_logs_file_fullname)
             Write_text_to_a_file(Startup.Scan_Elapsed_time, Scan_logs_file_fullname)
 
             Dim status As String = Nothing
@@ -56,7 +56,7 @@ Module Reports
                 ' Each row needs at least three subitems. Columns A, B, C are written as "B Found
                 ' : A : C".
                 Dim To_Write As String = Form1.ListResults.Items(I).SubItems(1).Text & " Found : " & Form1.ListResults.Items(I).SubItems(0).Text & " : " & Form1.ListResults.Items(I).SubItems(2).Text
-                Write_text_to_a_file(To_Write.ToString, Scan_logs_file_fullname)
+                Write_text_to_a_file(To_Write, Scan_logs_file_fullname)
             Next
         Catch ex As Exception
 
@@ -74,9 +74,9 @@ Module Reports
             Write_text_to_a_file("", Repair_logs_file_fullname)
             Write_text_to_a_file("Adware Removal Tool " & Startup.App_Version, Repair_logs_file_fullname)
             Write_text_to_a_file("Time: " & Startup.date_n_time, Repair_logs_file_fullname)
-            Write_text_to_a_file("OS: " & OScheck.OS_version.ToString & " - " & OScheck.Bit_Artchitechture.ToString & " Bit", Repair_logs_file_fullname)
-            Write_text_to_a_file("Account Name: " & Environment.UserName.ToString, Repair_logs_file_fullname)
-            Write_text_to_a_file("Adware Definition: " & Startup.DB_Version.ToString, Repair_logs_file_fullname)
+            Write_text_to_a_file("OS: " & OScheck.OS_version.ToString & " - " & OScheck.Bit_Artchitechture & " Bit", Repair_logs_file_fullname)
+            Write_text_to_a_file("Account Name: " & Environment.UserName, Repair_logs_file_fullname)
+            Write_text_to_a_file("Adware Definition: " & Startup.DB_Version, Repair_logs_file_fullname)
             ' The scan's elapsed time is reused in the repair header.
             Write_text_to_a_file(Startup.Scan_Elapsed_time, Repair_logs_file_fullname)
 
@@ -104,7 +104,7 @@ Module Reports
             For I As Integer = 0 To Form1.ListView_Cleaning_Report.Items.Count - 1
                 ' Columns A, B, C are written as "A ->> B ->> C" followed by an extra line break.
                 Dim To_Write As String = Form1.ListView_Cleaning_Report.Items(I).SubItems(0).Text & " ->> " & Form1.ListView_Cleaning_Report.Items(I).SubItems(1).Text & " ->> " & Form1.ListView_Cleaning_Report.Items(I).SubItems(2).Text & vbCrLf
-                Write_text_to_a_file(To_Write.ToString, Repair_logs_file_fullname)
+                Write_text_to_a_file(To_Write, Repair_logs_file_fullname)
             Next
         Catch ex As Exception
 

@@ -274,7 +274,7 @@ Module Search_CLSID
                             Temp_location = key.ToString() & "\"
                             ' GetValue without options expands environment variables in
                             ' REG_EXPAND_SZ data, so the expanded text is what gets matched.
-                            data = CType(key.GetValue(valueName), [String])
+                            data = CType(key.GetValue(valueName), String)
                         Catch ex As Exception
                         End Try
                         If searchData And Not (data Is Nothing) Then
