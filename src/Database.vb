@@ -311,7 +311,7 @@ Module Database
                 HttpResp.Close()
             End If
             p_CurrentLocation = "Failed to update adware definition"
-            TryagainDisclaimer()
+            Ask_to_try_again()
             Status = False
         End Try
 
@@ -330,7 +330,7 @@ Module Database
 
     End Sub
 
-    Private Sub TryagainDisclaimer()
+    Private Sub Ask_to_try_again()
 
         Dim result As MsgBoxResult = MsgBox("Couldn't found server connectivity to update the Adware definition - Please click on 'Retry' button to try again or click on 'Cancel' button to close", MsgBoxStyle.RetryCancel)
         If result = MsgBoxResult.Retry Then
@@ -356,72 +356,72 @@ Module Database
 
             '!~!~!~!~Bellow Line generates the Table of files names which are being used for finding adware name using their files in InspectFiles method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the file names from table of virus definition
-            List_Name_file1.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "pro_file_mode = '1'", Column_vt_file_name))
-            List_Name_file0.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "pro_file_mode = '0'", Column_vt_file_name))
-            List_Name_file.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_file_name))
+            List_Name_file1.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "pro_file_mode = '1'", Column_vt_file_name))
+            List_Name_file0.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "pro_file_mode = '0'", Column_vt_file_name))
+            List_Name_file.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_file_name))
 
 
             '!~!~!~!~Bellow Line generates the Table of Folder names which are being used for finding adware name using their Folders in InspectFolders method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the Folder names from table of virus definition
 
-            List_Name_Folder1.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "pro_folder_mode = '1'", Column_vt_folder_name))
-            List_Name_Folder0.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "pro_folder_mode = '0'", Column_vt_folder_name))
-            List_Name_Folder.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_folder_name))
+            List_Name_Folder1.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "pro_folder_mode = '1'", Column_vt_folder_name))
+            List_Name_Folder0.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "pro_folder_mode = '0'", Column_vt_folder_name))
+            List_Name_Folder.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_folder_name))
 
             '!~!~!~!~Bellow Line generates the Table of GUID_names which are being used for finding adware name using their GUID_names in GUID_Identity method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the GUID_names names from table of virus definition
-            List_Name_GUID_name.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_GUID_name))
+            List_Name_GUID_name.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_GUID_name))
 
             '!~!~!~!~Bellow Line generates the Table of url which are being used for finding adware name using their urls in GUID_Identity method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the urls from table of virus definition
-            List_Name_url.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_url))
+            List_Name_url.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_url))
 
             '!~!~!~!~Bellow Line generates the Table of extension which are being used for finding adware name using their extensions in GUID_Identity method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the extensions from table of virus definition
-            List_Name_Extension.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_extension))
+            List_Name_Extension.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_extension))
 
             '!~!~!~!~Bellow Line generates the Table of task which are being used for finding adware name using their tasks in identify_Tasks method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the tasks from table of virus definition
-            List_Name_task.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_task))
+            List_Name_task.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_task))
 
 
             '!~!~!~!~Bellow Line generates the Table of startups which are being used for finding adware name using their startups in Startup_Scanner method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the startups from table of virus definition
-            List_Name_startup.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_startup))
+            List_Name_startup.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_startup))
 
             '!~!~!~!~Bellow Line generates the Table of uninstalls which are being used for finding adware name using their uninstalls in Uninstall_Identity method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the uninstalls from table of virus definition
-            List_Name_uninstall.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_uninstall))
+            List_Name_uninstall.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_uninstall))
 
 
             '!~!~!~!~Bellow Line generates the Table of Service's which are being used for finding adware name using their files in Services_identity method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the Service names from table of virus definition
-            List_Name_service.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_services))
+            List_Name_service.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_services))
 
             '!~!~!~!~Bellow Line generates the Table of junk file names which are being used for finding adware name using their files in identify_junk method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the file names from table of virus definition
-            List_Name_junk_name.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_junk_name))
+            List_Name_junk_name.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_junk_name))
 
             '!~!~!~!~Bellow Line generates the Table of System32 file names which are being used for finding adware name using their files in Identify_SystemFolder method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the file names from table of virus definition
-            List_Name_system32_name1.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "system32_mode = '1'", Column_vt_system32_name))
-            List_Name_system32_name0.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "system32_mode = '0'", Column_vt_system32_name))
+            List_Name_system32_name1.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "system32_mode = '1'", Column_vt_system32_name))
+            List_Name_system32_name0.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "system32_mode = '0'", Column_vt_system32_name))
 
             '!~!~!~!~Bellow Line generates the Table of File finder names which are being used for finding adware name using their files in direct_file_finder method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the file names from table of virus definition
-            List_Name_direct_file_finder.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_direct_file_finder))
+            List_Name_direct_file_finder.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_direct_file_finder))
 
             '!~!~!~!~Bellow Line generates the Table of Folder finder names which are being used for finding adware name using their Folder in direct_folder_finder method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the Folder names from table of virus definition
-            List_Name_direct_folder_finder.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_direct_folder_finder))
+            List_Name_direct_folder_finder.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_direct_folder_finder))
 
             '!~!~!~!~Bellow Line generates the Table of Registry finder names which are being used for finding adware name using their files in direct_regkey_finder method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the Registry names from table of virus definition
-            List_Name_direct_regkey_finder.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_direct_regkey_finder))
+            List_Name_direct_regkey_finder.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_direct_regkey_finder))
 
             '!~!~!~!~Bellow Line generates the Table of publisher names which are being used/set for finding adware name using program files in publisher method(functions.vb)!~!~!~!~!
             'Then at bellow selects all the Folder names from table of virus definition
-            List_Name_publisher_name.AddRange(Filter_as_query_NEW(local_dataset, Table_virus_table_name, "", Column_vt_publisher_name))
+            List_Name_publisher_name.AddRange(Filter_as_query_with_name(local_dataset, Table_virus_table_name, "", Column_vt_publisher_name))
 
             '!~!~!~!~Bellow Line generates the Table of exception names which are not to be fixed but ignored by the application
             'Then at bellow selects all the exception names from table of exceptions
@@ -524,7 +524,7 @@ Module Database
 
     End Sub
 
-    Public Function FetchKeywordsfromXML(ByVal Rest As System.Net.HttpWebResponse) As DataSet
+    Public Function FetchKeywordsfromXML(ByVal response As System.Net.HttpWebResponse) As DataSet
 
         If StatusOfCancel Then
             Return Nothing
@@ -535,7 +535,7 @@ Module Database
             Dim doc_main0 As XmlDocument
             doc_main0 = New XmlDocument
             doc_main0.XmlResolver = Nothing
-            doc_main0.Load(Rest.GetResponseStream)
+            doc_main0.Load(response.GetResponseStream)
             Dim XMLnodes_main As XmlNodeList
 
 
@@ -858,7 +858,7 @@ Module Database
         Return temp_list_folders
     End Function
 
-    Public Function Filter_as_query_NEW(ByVal ds As DataSet, ByVal table_name As String, ByVal qryString As String, ByVal get_clm_in_array As String) As List(Of String)
+    Public Function Filter_as_query_with_name(ByVal ds As DataSet, ByVal table_name As String, ByVal qryString As String, ByVal get_clm_in_array As String) As List(Of String)
 
         Dim temp_list_folders As List(Of String) = New List(Of String)
         Try

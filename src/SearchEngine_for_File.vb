@@ -20,7 +20,7 @@ Module SearchEngine_for_file
         Dim isMatch As Boolean = False
         ' Folders are searched breadth-first through this queue.
         Dim searchQueue As New Queue(Of String)
-        Dim folders() As String = Nothing
+        Dim entries() As String = Nothing
         Dim key_name_withnosplit As String = Nothing
 
         ' Check if the search location is exist and filter contains array or string:
@@ -57,17 +57,17 @@ Module SearchEngine_for_file
 
                 ' This lists only the current folder's files. Subfolders are reached through the
                 ' queue.
-                folders = Directory.GetFiles(searchLocation, "*")
+                entries = Directory.GetFiles(searchLocation, "*")
 
                 Dim f As Integer
-                For f = 0 To folders.Length - 1
+                For f = 0 To entries.Length - 1
                     isMatch = False
                     If StatusOfCancel Then
                         Return
                     End If
-                    p_CurrentLocation = folders(f)
+                    p_CurrentLocation = entries(f)
                     ' Only the file name is matched, never its folder path.
-                    Dim short1 As String = Path.GetFileName(p_CurrentLocation)
+                    Dim file_name As String = Path.GetFileName(p_CurrentLocation)
                     ' Every file tested is counted, including ones later skipped by the suffix
                     ' rule.
                     scanned_counting = scanned_counting + 1
@@ -83,14 +83,14 @@ Module SearchEngine_for_file
                             ' Exact mode compares the whole file name including its extension,
                             ' ignoring case. Keyword "setup.exe" matches "Setup.EXE", but keyword
                             ' "setup" does not.
-                            If short1.ToLower.Equals(find_what.ToLower) Then
+                            If file_name.ToLower.Equals(find_what.ToLower) Then
                                 isMatch = True
                                 Exit For
                             Else
                                 Continue For
                             End If
                         Else
-                            If short1.ToLower.Contains(find_what.ToLower) Then
+                            If file_name.ToLower.Contains(find_what.ToLower) Then
                                 isMatch = True
                                 Exit For
                             End If
@@ -124,7 +124,7 @@ Module SearchEngine_for_file
                                 ElseIf folder.Equals(" ") Then
                                     Continue For
                                 Else
-                                    If short1.ToLower.EndsWith(folder.ToLower) Then
+                                    If file_name.ToLower.EndsWith(folder.ToLower) Then
                                         selectExisted = True
                                         Exit For
                                     End If
@@ -150,10 +150,10 @@ Module SearchEngine_for_file
 
             If includeSubFolders Then
                 Try
-                    folders = Directory.GetDirectories(searchLocation)
+                    entries = Directory.GetDirectories(searchLocation)
 
                     Dim f As Integer
-                    For f = 0 To folders.Length - 1
+                    For f = 0 To entries.Length - 1
                         isMatch = False
                         If StatusOfCancel Then
                             Return
@@ -166,14 +166,14 @@ Module SearchEngine_for_file
                             Else
                                 ' A subfolder whose full path contains an exclusion, ignoring
                                 ' case, is not queued, so its whole subtree is skipped.
-                                If folders(f).ToLower.Contains(folder.ToLower) Then
+                                If entries(f).ToLower.Contains(folder.ToLower) Then
                                     isMatch = True
                                     Exit For
                                 End If
                             End If
                         Next
                         If Not isMatch Then
-                            searchQueue.Enqueue(folders(f))
+                            searchQueue.Enqueue(entries(f))
                         End If
                     Next
 

@@ -5,22 +5,21 @@ Imports System.IO
 Module SearchEngine_for_brow
     ' The search engine used for browser
     Public Sub main(ByVal Full_text_without_split As String, ByVal searchFilters As List(Of String), ByVal excludeFolders As List(Of String), ByVal includeSubFolders As Boolean, ByVal matchExactString As Boolean)
-        ' firstly get the HKEID:
         Dim isMatch As Boolean = False
         ' Folders are searched breadth-first: each one is queued and then scanned in the order it
         ' was found.
         Dim searchQueue As New Queue(Of String)
-        Dim folders() As String = Nothing
+        Dim entries() As String = Nothing
         Dim key_name_withnosplit As String = Nothing
 
         ' Full_text_without_split has the layout "dataName <name> browser <path> folder
         ' <file_name> pattern <action> action". The markers include their surrounding spaces and
         ' must appear exactly so.
         Dim Data_name As String = LeftOf(Full_text_without_split, " <name> ")
-        Dim Current_Browser_in As String = centerOf(Full_text_without_split, " <name> ", " <path> ")
+        Dim Browser_Name As String = centerOf(Full_text_without_split, " <name> ", " <path> ")
         Dim Browser_Path As String = centerOf(Full_text_without_split, " <path> ", " <file_name> ")
-        ' RegRule is the wildcard pattern passed to Directory.GetFiles, for example "*.json".
-        Dim RegRule As String = centerOf(Full_text_without_split, " <file_name> ", " <action> ")
+        ' File_Pattern is the wildcard pattern passed to Directory.GetFiles, for example "*.json".
+        Dim File_Pattern As String = centerOf(Full_text_without_split, " <file_name> ", " <action> ")
         Dim Action_Delete_Value As String = RightOf(Full_text_without_split, " <action> ")
 
         ' Check if that location is exist and url_file contains array or string:
@@ -59,20 +58,19 @@ Module SearchEngine_for_brow
 
                 ' A failed listing skips this folder's files, and a file that can't be read is
                 ' skipped alone. The subfolders are still queued below.
-                folders = Directory.GetFiles(Browser_Path, RegRule)
+                entries = Directory.GetFiles(Browser_Path, File_Pattern)
 
                 Dim f As Integer
-                For f = 0 To folders.Length - 1
+                For f = 0 To entries.Length - 1
                     isMatch = False
                     If StatusOfCancel Then
                         Return
                     End If
-                    p_CurrentLocation = folders(f)
-                    Dim short1 As String = Path.GetFileName(p_CurrentLocation)
+                    p_CurrentLocation = entries(f)
                     ' The whole file is read into memory and matched as one string.
                     Dim wholeText As String = Nothing
                     Try
-                        wholeText = File.ReadAllText(folders(f))
+                        wholeText = File.ReadAllText(entries(f))
                     Catch ex As Exception
                         Continue For
                     End Try
@@ -108,7 +106,7 @@ Module SearchEngine_for_brow
                         selectList.Clear()
                         ' Single quotes are doubled to escape them in the DataTable filter
                         ' expression. For example, browser "O'B" becomes 'Browser: O''B'.
-                        Dim str_select As String = ("Type = 'Browser: " & Replace(Current_Browser_in, "'", "''") & "'")
+                        Dim str_select As String = ("Type = 'Browser: " & Replace(Browser_Name, "'", "''") & "'")
 
                         Try
                             selectList.AddRange(Filter_as_query(local_dataset, Table_Scan_Result_Table_name, str_select, clm_sr_path))
@@ -127,7 +125,7 @@ Module SearchEngine_for_brow
                             ' The row layout is keyword name, type label and full path.
                             Dim newRow(2) As String
                             newRow(0) = key_name_withnosplit
-                            newRow(1) = "Browser: " & Current_Browser_in
+                            newRow(1) = "Browser: " & Browser_Name
                             newRow(2) = p_CurrentLocation
                             local_dataset.Tables(Table_Scan_Result_Table_name).Rows.Add(newRow)
                             key_name_withnosplit = Nothing
@@ -138,9 +136,9 @@ Module SearchEngine_for_brow
             End Try
             If includeSubFolders Then
                 Try
-                    folders = Directory.GetDirectories(Browser_Path)
+                    entries = Directory.GetDirectories(Browser_Path)
                     Dim f As Integer
-                    For f = 0 To folders.Length - 1
+                    For f = 0 To entries.Length - 1
                         isMatch = False
                         If StatusOfCancel Then
                             Return
@@ -153,14 +151,14 @@ Module SearchEngine_for_brow
                             Else
                                 ' An excluded subfolder is not queued, so nothing beneath it is
                                 ' scanned.
-                                If folders(f).ToLower.Contains(folder.ToLower) Then
+                                If entries(f).ToLower.Contains(folder.ToLower) Then
                                     isMatch = True
                                     Exit For
                                 End If
                             End If
                         Next
                         If Not isMatch Then
-                            searchQueue.Enqueue(folders(f))
+                            searchQueue.Enqueue(entries(f))
                         End If
                     Next
                 Catch ex As Exception

@@ -12,7 +12,7 @@ Module SearchEngine_for_folder
                                 ByVal matchExactString As Boolean, _
                                 ByVal Purpose_of_search As String)
 
-        Dim sliProgress1progressValue As Integer = 0
+        Dim expanded_folder_count As Integer = 0
         Dim shortFolderName As String
         Dim isMatch As Boolean = False
         Dim searchQueue As New Queue(Of String)
@@ -36,12 +36,12 @@ Module SearchEngine_for_folder
             ' The counter is 0 only for the first folder dequeued. Without includeSubFolders, only
             ' the starting folder's direct children are tested, and later queued folders are
             ' dequeued without being expanded.
-            If includeSubFolders = True OrElse sliProgress1progressValue = 0 Then
+            If includeSubFolders = True OrElse expanded_folder_count = 0 Then
 
 
                 Try
 
-                    sliProgress1progressValue = sliProgress1progressValue + 1
+                    expanded_folder_count = expanded_folder_count + 1
 
                     folders = Directory.GetDirectories(searchLocation)
 

@@ -32,7 +32,7 @@ Module Search_CLSID
             For Each subkeyName In key.GetSubKeyNames()
                 If StatusOfCancel Then Exit For
                 Dim Temp_Key As RegistryKey = Nothing
-                Dim Temp_str As String = Nothing
+                Dim found_name As String = Nothing
                 Try
                     ' A subkey that fails to open or no longer exists is skipped without a
                     ' message.
@@ -42,13 +42,13 @@ Module Search_CLSID
                 If Not Temp_Key Is Nothing Then
                     ' Only string data is searched here, not key or value names, and every level
                     ' below is included. Only this top-level call passes rootkey as True.
-                    Temp_str = CLSID_Search_Engine(Temp_Key, My_Key_Name, My_Value_Name, Keywords_list0, Database.List_Name_exception_for_registry, False, False, True, True, Exact_Search, True)
+                    found_name = CLSID_Search_Engine(Temp_Key, My_Key_Name, My_Value_Name, Keywords_list0, Database.List_Name_exception_for_registry, False, False, True, True, Exact_Search, True)
                     ' Comparing a String with Nothing treats Nothing as an empty string, so an
                     ' empty name part also counts as no match.
-                    If Temp_str <> Nothing Then
+                    If found_name <> Nothing Then
                         ' Stored as "name<split>subkeyName", the same delimiter the filter entries
                         ' use. For example, name "Bar" found under subkey "X" gives "Bar<split>X".
-                        Temp_list.Add(Temp_str & "<split>" & subkeyName)
+                        Temp_list.Add(found_name & "<split>" & subkeyName)
                     End If
                     Temp_Key.Close()
                 End If
@@ -76,7 +76,7 @@ Module Search_CLSID
         ' descendant. Returns Nothing when nothing matches or the scan is cancelled. The order is
         ' subkey names, then value names and string data, then recursion, and the first hit ends
         ' the whole search.
-        Dim Get_Full_Text_from_keywords As String = Nothing
+        Dim found_name As String = Nothing
         If (key Is Nothing) Then
             Return Nothing
         End If
@@ -111,9 +111,9 @@ Module Search_CLSID
         If Not skipKeys Then
 
             If rootkey Then
-                Dim filename_tempkey As String = key.ToString
-                If filename_tempkey.Contains("\") Then
-                    filename_tempkey = filename_tempkey.Substring(filename_tempkey.LastIndexOf("\") + 1)
+                Dim key_own_name As String = key.ToString
+                If key_own_name.Contains("\") Then
+                    key_own_name = key_own_name.Substring(key_own_name.LastIndexOf("\") + 1)
                 End If
 
                 isMatch = False
@@ -127,14 +127,14 @@ Module Search_CLSID
                         Continue For
                     End If
                     If matchExactString Then
-                        If filename_tempkey.ToLower.Equals(find_what.ToLower) Then
+                        If key_own_name.ToLower.Equals(find_what.ToLower) Then
                             isMatch = True
                             Exit For
                         Else
                             Continue For
                         End If
                     Else
-                        If filename_tempkey.ToLower.Contains(find_what.ToLower) Then
+                        If key_own_name.ToLower.Contains(find_what.ToLower) Then
                             isMatch = True
                             Exit For
                         End If
@@ -193,8 +193,7 @@ Module Search_CLSID
                         ' key_name_withnosplit still holds the name of the matching filter,
                         ' because the loop exited on that entry.
                         If isMatch Then
-                            Get_Full_Text_from_keywords = key_name_withnosplit
-                            Return Get_Full_Text_from_keywords
+                            Return key_name_withnosplit
                         End If
                     End If
                 Catch ex As Exception
@@ -262,8 +261,7 @@ Module Search_CLSID
                                 End If
                             Next
                             If isMatch Then
-                                Get_Full_Text_from_keywords = key_name_withnosplit
-                                Return Get_Full_Text_from_keywords
+                                Return key_name_withnosplit
                             End If
                         End If
                     End If
@@ -320,8 +318,7 @@ Module Search_CLSID
                                 End If
                             Next
                             If isMatch Then
-                                Get_Full_Text_from_keywords = key_name_withnosplit
-                                Return Get_Full_Text_from_keywords
+                                Return key_name_withnosplit
                             End If
                         End If
                     End If
@@ -366,9 +363,9 @@ Module Search_CLSID
                         Using subkey As RegistryKey = key.OpenSubKey(subkeyName)
                             ' Recursive calls pass rootkey as False. The first non-empty result
                             ' stops the scan of the remaining sibling subkeys.
-                            Get_Full_Text_from_keywords = CLSID_Search_Engine(subkey, My_Key_Name, My_Value_Name, searchFilters, excludeKeys, searchKeys, searchValues, searchData, includeSubKeys, matchExactString, False)
-                            If Get_Full_Text_from_keywords <> Nothing Then
-                                Return Get_Full_Text_from_keywords
+                            found_name = CLSID_Search_Engine(subkey, My_Key_Name, My_Value_Name, searchFilters, excludeKeys, searchKeys, searchValues, searchData, includeSubKeys, matchExactString, False)
+                            If found_name <> Nothing Then
+                                Return found_name
                             End If
                         End Using
                     Catch ex As Exception
@@ -376,6 +373,6 @@ Module Search_CLSID
                 Next
             End If
         End If
-        Return Get_Full_Text_from_keywords
+        Return found_name
     End Function
 End Module
