@@ -44,7 +44,6 @@ Module Functions
 
     Public Sub Delay(ByVal dblSecs As Double)
         Try
-            Now.AddSeconds(1.0 / 86400.0)
             Dim endTime As DateTime = Now.AddSeconds(1.0 / 86400.0).AddSeconds(dblSecs)
             Do While Now <= endTime
                 Application.DoEvents()
@@ -143,11 +142,9 @@ Module Functions
 
     Public Sub Write_text_to_a_file(ByVal Text_to_write As String, ByVal Filename_Withpath As String)
         Try
-            Dim txt2 As String = Text_to_write + vbNewLine
-            My.Computer.FileSystem.WriteAllText(Filename_Withpath, txt2, True)
+            My.Computer.FileSystem.WriteAllText(Filename_Withpath, Text_to_write + vbNewLine, True)
         Catch ex As Exception
         End Try
-        Text_to_write = Nothing
     End Sub
 
     Dim remainsdeletefiles As New List(Of String)

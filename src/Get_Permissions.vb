@@ -56,9 +56,9 @@ Module Get_Permissions
         Do
             result = False
             Dim processes() As Process = System.Diagnostics.Process.GetProcesses
-            Dim B As Process
-            For Each B In processes
-                If B.ProcessName.ToLower.Contains(process_name) Then
+            Dim running_process As Process
+            For Each running_process In processes
+                If running_process.ProcessName.ToLower.Contains(process_name) Then
                     result = True
                     Exit For
                 End If
@@ -100,11 +100,11 @@ Module Get_Permissions
         If Not Process_Name = Nothing Then
             Try
                 Dim processes() As Process = System.Diagnostics.Process.GetProcesses
-                Dim B As Process
-                For Each B In processes
-                    If B.ProcessName.ToLower.Contains(Process_Name.ToLower) Then
+                Dim running_process As Process
+                For Each running_process In processes
+                    If running_process.ProcessName.ToLower.Contains(Process_Name.ToLower) Then
                         Try
-                            Dim myProcessArray As Process() = Process.GetProcessesByName(B.ProcessName)
+                            Dim myProcessArray As Process() = Process.GetProcessesByName(running_process.ProcessName)
                             For Each myProcess As Process In myProcessArray
                                 Try
                                     myProcess.Kill()

@@ -1,6 +1,6 @@
 Module Repair_Process
 
-    Dim list1 As New List(Of String)
+    Dim browser_process_names As New List(Of String)
 
     Sub main()
 
@@ -18,17 +18,17 @@ Module Repair_Process
         ' Browsers are closed first so that profile files and settings they hold open can be
         ' deleted or rewritten. Matching is a case-insensitive substring test, so any process
         ' whose name contains one of these words is ended too.
-        list1.Add("iexplore")
-        list1.Add("Chrome")
-        list1.Add("firefox")
-        list1.Add("opera")
-        list1.Add("safari")
+        browser_process_names.Add("iexplore")
+        browser_process_names.Add("Chrome")
+        browser_process_names.Add("firefox")
+        browser_process_names.Add("opera")
+        browser_process_names.Add("safari")
         Try
-            For Each proc1 As Process In Process.GetProcesses()
-                For Each String1 As String In list1
+            For Each running_process As Process In Process.GetProcesses()
+                For Each browser_name As String In browser_process_names
                     Try
-                        If proc1.ProcessName.ToLower.Contains(String1.ToLower) Then
-                            killtask(proc1.ProcessName)
+                        If running_process.ProcessName.ToLower.Contains(browser_name.ToLower) Then
+                            killtask(running_process.ProcessName)
                         End If
                     Catch ex As Exception
                     End Try
@@ -59,16 +59,16 @@ Module Repair_Process
             Try
                 P_Progressbar_Value = 20
                 If local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(1).ToString.ToLower = "File".ToLower Then
-                    Dim current_full_file_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
-                    File_Removal(current_full_file_path)
+                    Dim item_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
+                    File_Removal(item_path)
                 End If
             Catch ex As Exception
 
             End Try
             Try
                 If local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(1).ToString.ToLower = "Shortcut".ToLower Then
-                    Dim current_full_file_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
-                    Shortcut_Recreator(current_full_file_path)
+                    Dim item_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
+                    Shortcut_Recreator(item_path)
                 End If
             Catch ex As Exception
 
@@ -79,8 +79,8 @@ Module Repair_Process
             Try
                 P_Progressbar_Value = 30
                 If local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(1).ToString.ToLower = "Folder".ToLower Then
-                    Dim current_full_file_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
-                    Folder_Removal(current_full_file_path)
+                    Dim item_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
+                    Folder_Removal(item_path)
                 End If
             Catch ex As Exception
 
@@ -91,8 +91,8 @@ Module Repair_Process
             Try
                 P_Progressbar_Value = 50
                 If local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(1).ToString.ToLower = "Registry Data".ToLower Then
-                    Dim current_full_file_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
-                    Registry_Value_data_Removal(current_full_file_path)
+                    Dim item_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
+                    Registry_Value_data_Removal(item_path)
                 End If
             Catch ex As Exception
 
@@ -102,8 +102,8 @@ Module Repair_Process
             Try
                 P_Progressbar_Value = 70
                 If local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(1).ToString.ToLower = "Registry Value".ToLower Then
-                    Dim current_full_file_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
-                    Registry_Value_Name_Removal(current_full_file_path)
+                    Dim item_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
+                    Registry_Value_Name_Removal(item_path)
                 End If
             Catch ex As Exception
 
@@ -116,8 +116,8 @@ Module Repair_Process
                 ' Unlike the other passes, this one matches any type that contains "browser", not
                 ' one exact type.
                 If local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(1).ToString.ToLower.Contains("Browser".ToLower) Then
-                    Dim current_full_file_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
-                    Brow_File_Removal(current_full_file_path)
+                    Dim item_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
+                    Brow_File_Removal(item_path)
                 End If
             Catch ex As Exception
 
@@ -127,8 +127,8 @@ Module Repair_Process
             Try
                 P_Progressbar_Value = 90
                 If local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(1).ToString.ToLower = "Registry Key".ToLower Then
-                    Dim current_full_file_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
-                    Registry_Key_Removal(current_full_file_path)
+                    Dim item_path As String = local_dataset.Tables(Table_checked_list_table_name).Rows(ix).Item(2).ToString
+                    Registry_Key_Removal(item_path)
                 End If
             Catch ex As Exception
 
@@ -372,8 +372,8 @@ Module Repair_Process
             End Try
             Try
                 If My.Computer.FileSystem.FileExists(fullfilename) = True Then
-                    Dim dl1 As New IO.FileInfo(fullfilename)
-                    dl1.Delete()
+                    Dim file_info As New IO.FileInfo(fullfilename)
+                    file_info.Delete()
                 End If
             Catch ex As Exception
             End Try
@@ -447,15 +447,15 @@ Module Repair_Process
 
             Try
                 If IO.Directory.Exists(dirpath) = True Then
-                    Dim dl2 As New IO.DirectoryInfo(dirpath)
-                    dl2.Delete()
+                    Dim folder_info As New IO.DirectoryInfo(dirpath)
+                    folder_info.Delete()
                 End If
             Catch ex As Exception
             End Try
             Try
                 If IO.Directory.Exists(dirpath) = True Then
-                    Dim dl2 As New IO.DirectoryInfo(dirpath)
-                    dl2.Delete(True)
+                    Dim folder_info As New IO.DirectoryInfo(dirpath)
+                    folder_info.Delete(True)
                 End If
             Catch ex As Exception
             End Try
@@ -473,8 +473,8 @@ Module Repair_Process
             End Try
             Try
                 If IO.Directory.Exists(dirpath) = True Then
-                    Dim dl2 As New IO.DirectoryInfo(dirpath)
-                    dl2.Delete()
+                    Dim folder_info As New IO.DirectoryInfo(dirpath)
+                    folder_info.Delete()
                 End If
             Catch ex As Exception
             End Try
@@ -491,34 +491,30 @@ Module Repair_Process
     Sub Registry_Key_Removal(ByRef FullPath As String)
 
         If FullPath Is Nothing Then Exit Sub
-        Dim i As String
-        Dim I_Sub As String = Nothing
-        i = String.Empty
         ' The text before the " <RegKey:> " marker is the parent key that gets opened. The text
         ' after it is the subkey name whose tree is deleted.
-        i = LeftOf(FullPath, " <RegKey:> ")
-        I_Sub = RightOf(FullPath, " <RegKey:> ")
+        Dim parent_key_path As String = LeftOf(FullPath, " <RegKey:> ")
+        Dim subkey_name As String = RightOf(FullPath, " <RegKey:> ")
 
         ' FullPath is ByRef, so the caller's variable now holds only the key path. main passes a
         ' local copy, which leaves the table row unchanged.
-        FullPath = i
+        FullPath = parent_key_path
 
-        p_CurrentLocation = FullPath + I_Sub
+        p_CurrentLocation = FullPath + subkey_name
         p_Current_Status = "Removing Registry Keys"
 
         Dim rootkey As Microsoft.Win32.RegistryKey = Nothing
         Dim subKeyString As String = String.Empty
-        Dim k As Microsoft.Win32.RegistryKey = Nothing
+        Dim key As Microsoft.Win32.RegistryKey = Nothing
 
         Try
 
 
-            Dim x As String = String.Empty
-            x = LeftOf(FullPath, "\")
+            Dim rootKeyString As String = LeftOf(FullPath, "\")
             subKeyString = RightOf(FullPath, "\")
             ' Root names are compared exactly as written. An abbreviated root such as HKCU matches
             ' no case, so rootkey stays Nothing and every later step fails silently.
-            Select Case x
+            Select Case rootKeyString
                 Case "HKEY_CLASSES_ROOT"
                     rootkey = Microsoft.Win32.Registry.ClassesRoot
                 Case "HKEY_CURRENT_USER"
@@ -534,41 +530,41 @@ Module Repair_Process
             If rootkey IsNot Nothing Then
                 ' The key is opened writable, because DeleteSubKeyTree, DeleteValue and SetValue
                 ' all need write access.
-                k = rootkey.OpenSubKey(subKeyString, True)
+                key = rootkey.OpenSubKey(subKeyString, True)
             Else
 
             End If
         Catch ex As Exception
         End Try
 
-        ' If k is Nothing, every step from here throws and is swallowed. removal_status then stays
+        ' If key is Nothing, every step from here throws and is swallowed. removal_status then stays
         ' False and the key is reported as failed.
         Try
-            If k.OpenSubKey(I_Sub) IsNot Nothing Then
+            If key.OpenSubKey(subkey_name) IsNot Nothing Then
                 ' DeleteSubKeyTree removes the subkey together with all of its descendants.
-                k.DeleteSubKeyTree(I_Sub)
+                key.DeleteSubKeyTree(subkey_name)
             End If
         Catch ex As Exception
         End Try
 
         Try
-            If k.OpenSubKey(I_Sub) IsNot Nothing Then
+            If key.OpenSubKey(subkey_name) IsNot Nothing Then
                 ' RegistryKey.ToString gives the full key name including its root, so this passes
                 ' the full path of the subkey.
-                Get_Registry_Permission(k.ToString + "\" + I_Sub)
+                Get_Registry_Permission(key.ToString + "\" + subkey_name)
             End If
         Catch ex As Exception
         End Try
         Try
-            If k.OpenSubKey(I_Sub) IsNot Nothing Then
-                k.DeleteSubKeyTree(I_Sub)
+            If key.OpenSubKey(subkey_name) IsNot Nothing Then
+                key.DeleteSubKeyTree(subkey_name)
             End If
         Catch ex As Exception
         End Try
 
         Dim removal_status As Boolean = False
         Try
-            If k.OpenSubKey(I_Sub) Is Nothing Then
+            If key.OpenSubKey(subkey_name) Is Nothing Then
                 removal_status = True
             Else
 
@@ -590,27 +586,23 @@ Module Repair_Process
     End Sub
     Sub Registry_Value_Name_Removal(ByRef FullPath As String)
 
-        Dim I_Sub As String = Nothing
-        Dim i As String
-        i = String.Empty
-        i = LeftOf(FullPath, " <RegValue:> ")
-        I_Sub = RightOf(FullPath, " <RegValue:> ")
+        Dim key_path As String = LeftOf(FullPath, " <RegValue:> ")
+        Dim value_name As String = RightOf(FullPath, " <RegValue:> ")
 
-        FullPath = i
+        FullPath = key_path
 
-        p_CurrentLocation = FullPath + " <RegValue:> " + I_Sub
+        p_CurrentLocation = FullPath + " <RegValue:> " + value_name
         p_Current_Status = "Removing Registry Values"
 
         Dim rootkey As Microsoft.Win32.RegistryKey = Nothing
         Dim subKeyString As String = String.Empty
-        Dim k As Microsoft.Win32.RegistryKey = Nothing
+        Dim key As Microsoft.Win32.RegistryKey = Nothing
 
         Try
 
-            Dim x As String = String.Empty
-            x = LeftOf(FullPath, "\")
+            Dim rootKeyString As String = LeftOf(FullPath, "\")
             subKeyString = RightOf(FullPath, "\")
-            Select Case x
+            Select Case rootKeyString
                 Case "HKEY_CLASSES_ROOT"
                     rootkey = Microsoft.Win32.Registry.ClassesRoot
                 Case "HKEY_CURRENT_USER"
@@ -624,7 +616,7 @@ Module Repair_Process
                 Case Else
             End Select
             If rootkey IsNot Nothing Then
-                k = rootkey.OpenSubKey(subKeyString, True)
+                key = rootkey.OpenSubKey(subKeyString, True)
             Else
 
             End If
@@ -634,13 +626,13 @@ Module Repair_Process
 
         Dim removal_status As Boolean = False
 
-        If k IsNot Nothing Then
+        If key IsNot Nothing Then
 
             Try
                 ' Passing Nothing as the default tells a missing value apart from an empty one.
-                Dim v As Object = k.GetValue(I_Sub, Nothing)
+                Dim v As Object = key.GetValue(value_name, Nothing)
                 If v IsNot Nothing Then
-                    k.DeleteValue(I_Sub)
+                    key.DeleteValue(value_name)
                     removal_status = True
                 End If
             Catch ex As Exception
@@ -648,7 +640,7 @@ Module Repair_Process
 
             If removal_status = False Then
                 Try
-                    Get_Registry_Permission(k.ToString)
+                    Get_Registry_Permission(key.ToString)
                 Catch ex As Exception
                 End Try
             End If
@@ -658,7 +650,7 @@ Module Repair_Process
                     ' With throwOnMissingValue set to True this throws when the value is already
                     ' gone, leaving removal_status False. The final check below still reports a
                     ' value that is absent as deleted.
-                    k.DeleteValue(I_Sub, True)
+                    key.DeleteValue(value_name, True)
                     removal_status = True
                 End If
             Catch ex As Exception
@@ -671,9 +663,9 @@ Module Repair_Process
         Dim removal_status_2 As Boolean = False
         Try
 
-            ' If k is Nothing this throws, removal_status_2 stays False, and the row is reported
+            ' If key is Nothing this throws, removal_status_2 stays False, and the row is reported
             ' as failed.
-            v2 = k.GetValue(I_Sub, Nothing)
+            v2 = key.GetValue(value_name, Nothing)
             If v2 Is Nothing Then
                 removal_status_2 = True
             End If
@@ -690,22 +682,20 @@ Module Repair_Process
 
     End Sub
     Sub Registry_Value_data_Removal(ByRef FullPath As String)
-        Dim I As String = String.Empty
-        Dim data_value_for_I As Object = Nothing
+        Dim key_path As String = String.Empty
+        Dim key_and_value_name As String = Nothing
         Dim Value_Name_For_Data As String = Nothing
         Dim Data_Value As String = Nothing
         Dim valtype As Microsoft.Win32.RegistryValueKind
-        I = String.Empty
-        data_value_for_I = Nothing
 
 
         ' Expected layout is "key <RegValue:> name <RegData:> data". For
         ' "HKEY_CURRENT_USER\Software\Foo <RegValue:> Start <RegData:> bar.exe" the key is
         ' "HKEY_CURRENT_USER\Software\Foo", the value name is "Start" and the data is "bar.exe".
-        I = LeftOf(FullPath, " <RegValue:> ")
-        data_value_for_I = LeftOf(FullPath, " <RegData:> ")
+        key_path = LeftOf(FullPath, " <RegValue:> ")
+        key_and_value_name = LeftOf(FullPath, " <RegData:> ")
 
-        Value_Name_For_Data = RightOf(data_value_for_I, " <RegValue:> ")
+        Value_Name_For_Data = RightOf(key_and_value_name, " <RegValue:> ")
 
         Data_Value = RightOf(FullPath, " <RegData:> ")
 
@@ -714,13 +704,12 @@ Module Repair_Process
 
         Dim rootkey As Microsoft.Win32.RegistryKey = Nothing
         Dim subKeyString As String = String.Empty
-        Dim k As Microsoft.Win32.RegistryKey = Nothing
+        Dim key As Microsoft.Win32.RegistryKey = Nothing
 
         Try
-            Dim x As String = String.Empty
-            x = LeftOf(I, "\")
-            subKeyString = RightOf(I, "\")
-            Select Case x
+            Dim rootKeyString As String = LeftOf(key_path, "\")
+            subKeyString = RightOf(key_path, "\")
+            Select Case rootKeyString
                 Case "HKEY_CLASSES_ROOT"
                     rootkey = Microsoft.Win32.Registry.ClassesRoot
                 Case "HKEY_CURRENT_USER"
@@ -735,7 +724,7 @@ Module Repair_Process
             End Select
 
             If rootkey IsNot Nothing Then
-                k = rootkey.OpenSubKey(subKeyString, True)
+                key = rootkey.OpenSubKey(subKeyString, True)
             Else
             End If
         Catch ex As Exception
@@ -743,10 +732,9 @@ Module Repair_Process
         End Try
 
         Try
-            Dim removal_value_kind_status As Boolean = False
             ' The kind is read first so the emptied value keeps its original type. If the read
             ' fails, valtype keeps its default.
-            valtype = k.GetValueKind(Value_Name_For_Data)
+            valtype = key.GetValueKind(Value_Name_For_Data)
         Catch ex As Exception
 
         End Try
@@ -754,22 +742,22 @@ Module Repair_Process
         Try
             ' The data is only blanked when it still equals the flagged text. The value name
             ' itself stays in place.
-            If k.GetValue(Value_Name_For_Data) = Data_Value Then
-                k.SetValue(Value_Name_For_Data, "", valtype)
+            If key.GetValue(Value_Name_For_Data) = Data_Value Then
+                key.SetValue(Value_Name_For_Data, "", valtype)
             End If
         Catch ex As Exception
 
         End Try
         Try
-            If k.GetValue(Value_Name_For_Data) = Data_Value Then
-                Get_Registry_Permission(k.ToString)
+            If key.GetValue(Value_Name_For_Data) = Data_Value Then
+                Get_Registry_Permission(key.ToString)
             End If
         Catch ex As Exception
 
         End Try
         Try
-            If k.GetValue(Value_Name_For_Data) = Data_Value Then
-                k.SetValue(Value_Name_For_Data, "", valtype)
+            If key.GetValue(Value_Name_For_Data) = Data_Value Then
+                key.SetValue(Value_Name_For_Data, "", valtype)
             End If
         Catch ex As Exception
 
@@ -781,7 +769,7 @@ Module Repair_Process
             ' Any data other than the flagged text counts as removed, including data changed since
             ' the scan. If the key could not be opened, the comparison throws and the row is
             ' reported as failed.
-            If Not (k.GetValue(Value_Name_For_Data) = Data_Value) Then
+            If Not (key.GetValue(Value_Name_For_Data) = Data_Value) Then
                 removal_status = True
             End If
         Catch ex As Exception
@@ -812,26 +800,26 @@ Module Repair_Process
         p_CurrentLocation = Shortcut_path
         p_Current_Status = "Shortcut Cleaning"
 
-        Dim repair_status_ As Boolean = False
+        Dim repair_status As Boolean = False
         Dim shortcut_file As Object
-        Dim shell1 As Object
+        Dim wscript_shell As Object
         Try
             ' Late binding to WScript.Shell means the shortcut properties below are resolved only
             ' at run time.
-            shell1 = CreateObject("WScript.Shell")
-            shortcut_file = shell1.CreateShortcut(Shortcut_path)
+            wscript_shell = CreateObject("WScript.Shell")
+            shortcut_file = wscript_shell.CreateShortcut(Shortcut_path)
             shortcut_file.TargetPath = Target_Path
             ' Clearing the arguments leaves the shortcut launching only the target, with nothing
             ' appended.
             shortcut_file.arguments = Nothing
             shortcut_file.Save()
             ' Success here only means Save did not throw. The target itself is never checked.
-            repair_status_ = True
+            repair_status = True
         Catch ex As Exception
 
         End Try
 
-        If repair_status_ Then
+        If repair_status Then
             Dim r1 As String() = New String() {"[-] Repaired", "Shortcut", p_CurrentLocation}
             local_dataset.Tables(Table_Repair_Result_table_name).Rows.Add(r1)
         Else
@@ -844,9 +832,9 @@ Module Repair_Process
 
         If My.Computer.FileSystem.DirectoryExists(FolderPath) = False Then Exit Sub
         Find_Files.main(FolderPath, "*.exe", List_Name_exception_for_system, True)
-        For Each File_file As String In Find_Files.file_found_file_name
+        For Each exe_name As String In Find_Files.file_found_file_name
             Try
-                Kill_Process_If_Contains(IO.Path.GetFileNameWithoutExtension(File_file))
+                Kill_Process_If_Contains(IO.Path.GetFileNameWithoutExtension(exe_name))
             Catch ex As Exception
 
             End Try
@@ -855,8 +843,8 @@ Module Repair_Process
 
     Sub Set_File_Security(ByVal fileName As String, ByVal domainName As String, ByVal userName As String)
         Try
-            Dim DirInfo As New IO.FileInfo(fileName)
-            Dim FlSecurity As System.Security.AccessControl.FileSecurity = DirInfo.GetAccessControl
+            Dim file_info As New IO.FileInfo(fileName)
+            Dim FlSecurity As System.Security.AccessControl.FileSecurity = file_info.GetAccessControl
             ' Protecting the rule set with inheritance discarded, then removing every explicit
             ' rule, leaves only the two rules added below. Ownership is written in the same
             ' SetAccessControl call.
@@ -923,11 +911,11 @@ Module Repair_Process
                 Find_Files.main(fullpath, "*", List_Name_exception_for_system, True)
                 ' Two passes are used so that every process started from these files is ended
                 ' before any deletion is attempted.
-                For Each File1 As String In Find_Files.file_found_full_name
+                For Each found_file As String In Find_Files.file_found_full_name
                     Try
-                        If My.Computer.FileSystem.FileExists(File1) Then
-                            If File1.ToLower.EndsWith("exe") Then
-                                Dim file_name_without_ext As String = IO.Path.GetFileNameWithoutExtension(File1)
+                        If My.Computer.FileSystem.FileExists(found_file) Then
+                            If found_file.ToLower.EndsWith("exe") Then
+                                Dim file_name_without_ext As String = IO.Path.GetFileNameWithoutExtension(found_file)
                                 Kill_Process_If_Contains(file_name_without_ext)
                             End If
                         End If
@@ -935,29 +923,29 @@ Module Repair_Process
 
                     End Try
                 Next
-                For Each File2 As String In Find_Files.file_found_full_name
+                For Each found_file As String In Find_Files.file_found_full_name
                     Try
-                        DeleteFile_try(File2)
+                        DeleteFile_try(found_file)
                     Catch ex As Exception
 
                     End Try
                     Try
-                        If My.Computer.FileSystem.FileExists(File2) Then
-                            Get_file_Permission(File2)
+                        If My.Computer.FileSystem.FileExists(found_file) Then
+                            Get_file_Permission(found_file)
                         End If
                     Catch ex As Exception
 
                     End Try
                     Try
-                        If My.Computer.FileSystem.FileExists(File2) Then
-                            set_file_attrib(File2)
+                        If My.Computer.FileSystem.FileExists(found_file) Then
+                            set_file_attrib(found_file)
                         End If
                     Catch ex As Exception
 
                     End Try
                     Try
-                        If My.Computer.FileSystem.FileExists(File2) Then
-                            DeleteFile_try(File2)
+                        If My.Computer.FileSystem.FileExists(found_file) Then
+                            DeleteFile_try(found_file)
                         End If
                     Catch ex As Exception
 
@@ -975,31 +963,31 @@ Module Repair_Process
         Try
             If IO.Directory.Exists(fullpath) Then
                 Find_Folders.Find_Folder_Now(fullpath, "*", List_Name_exception_for_system, True, False)
-                For Each Folder1 As String In Find_Folders.folderfoundfullpath
+                For Each found_folder As String In Find_Folders.folderfoundfullpath
                     Try
-                        If IO.Directory.Exists(Folder1) Then
-                            DeleteDirectory_try(Folder1)
+                        If IO.Directory.Exists(found_folder) Then
+                            DeleteDirectory_try(found_folder)
                         End If
                     Catch ex As Exception
 
                     End Try
                     Try
-                        If IO.Directory.Exists(Folder1) Then
-                            Get_Folder_Permission(Folder1)
+                        If IO.Directory.Exists(found_folder) Then
+                            Get_Folder_Permission(found_folder)
                         End If
                     Catch ex As Exception
 
                     End Try
                     Try
-                        If IO.Directory.Exists(Folder1) Then
-                            set_folder_attrib(Folder1)
+                        If IO.Directory.Exists(found_folder) Then
+                            set_folder_attrib(found_folder)
                         End If
                     Catch ex As Exception
 
                     End Try
                     Try
-                        If IO.Directory.Exists(Folder1) Then
-                            DeleteDirectory_try(Folder1)
+                        If IO.Directory.Exists(found_folder) Then
+                            DeleteDirectory_try(found_folder)
                         End If
                     Catch ex As Exception
 
@@ -1012,12 +1000,11 @@ Module Repair_Process
 
     End Sub
 
-    Sub Delete_directory_by_DOS(ByVal file_path As String)
-        If file_path IsNot Nothing AndAlso file_path.Contains("""") Then Exit Sub
-        Dim fullfilepath As String = """" + file_path + """"
-        Dim command_f As String = """" + Environment.GetEnvironmentVariable("homedrive") + "\windows\system32\cmd.exe" + """"
+    Sub Delete_directory_by_DOS(ByVal dir_path As String)
+        If dir_path IsNot Nothing AndAlso dir_path.Contains("""") Then Exit Sub
+        Dim quoted_path As String = """" + dir_path + """"
         Try
-            Shell("cmd.exe /c RMDIR /S /Q " + fullfilepath, AppWinStyle.Hide)
+            Shell("cmd.exe /c RMDIR /S /Q " + quoted_path, AppWinStyle.Hide)
         Catch ex As Exception
         End Try
     End Sub
@@ -1025,12 +1012,12 @@ Module Repair_Process
         ' The path is wrapped in double quotes for cmd, so a path that already contains a quote is
         ' refused rather than passed through unbalanced.
         If file_path IsNot Nothing AndAlso file_path.Contains("""") Then Exit Sub
-        Dim fullfilepath As String = """" + file_path + """"
+        Dim quoted_path As String = """" + file_path + """"
         Try
             ' Shell returns without waiting for cmd to finish, so the file may still exist when
             ' the caller checks right after this call. /F also removes read-only files and /A
             ' matches every attribute.
-            Shell("cmd.exe /c Del /F /Q /A " + fullfilepath, AppWinStyle.Hide)
+            Shell("cmd.exe /c Del /F /Q /A " + quoted_path, AppWinStyle.Hide)
         Catch ex As Exception
         End Try
     End Sub
@@ -1061,15 +1048,15 @@ Module Repair_Process
         Next
     End Sub
     Private Sub killtask(ByVal processname As String)
-        Dim killproc() As Process
-        Dim p1 As Process
+        Dim instances() As Process
+        Dim instance As Process
         Try
             ' GetProcessesByName needs the exact name without ".exe" and returns every instance.
             ' A failed Kill does not stop the remaining instances from being tried.
-            killproc = Process.GetProcessesByName(processname)
-            For Each p1 In killproc
+            instances = Process.GetProcessesByName(processname)
+            For Each instance In instances
                 Try
-                    p1.Kill()
+                    instance.Kill()
                 Catch ex As Exception
                 End Try
             Next
