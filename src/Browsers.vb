@@ -136,10 +136,9 @@ Module Browsers
         Dim subKeyString As String = String.Empty
 
         Try
-            Dim rootKeyString As String = String.Empty
             ' The hive name must match one of the five cases exactly. Any other text leaves root
             ' Nothing and the call does nothing.
-            rootKeyString = SearchEngine_for_registry.LeftOf(FullPath, "\")
+            Dim rootKeyString As String = SearchEngine_for_registry.LeftOf(FullPath, "\")
             subKeyString = SearchEngine_for_registry.RightOf(FullPath, "\")
             Select Case rootKeyString
                 Case "HKEY_CLASSES_ROOT"
@@ -194,8 +193,7 @@ Module Browsers
         Dim subKeyString As String = String.Empty
 
         Try
-            Dim rootKeyString As String = String.Empty
-            rootKeyString = SearchEngine_for_registry.LeftOf(Fullpath, "\")
+            Dim rootKeyString As String = SearchEngine_for_registry.LeftOf(Fullpath, "\")
             subKeyString = SearchEngine_for_registry.RightOf(Fullpath, "\")
             Select Case rootKeyString
                 Case "HKEY_CLASSES_ROOT"
@@ -254,9 +252,8 @@ Module Browsers
     Sub Reset_edge()
         Dim result = MsgBox("Click on [YES] button to reset your MS Edge browser or click on [NO] if you don't want to reset.", MsgBoxStyle.YesNo)
         If result = MsgBoxResult.Yes Then
-            Dim Reg_Location As String = Nothing : Dim Entry As String = Nothing
-            Reg_Location = "HKEY_CLASSES_ROOT\Local Settings\Software\Microsoft\Windows\CurrentVersion\AppContainer\Storage\microsoft.microsoftedge_8wekyb3d8bbwe\" : Entry = "MicrosoftEdge"
-            If Reg_Location Is Nothing Then : Exit Sub : End If
+            Dim Reg_Location As String = "HKEY_CLASSES_ROOT\Local Settings\Software\Microsoft\Windows\CurrentVersion\AppContainer\Storage\microsoft.microsoftedge_8wekyb3d8bbwe\"
+            Dim Entry As String = "MicrosoftEdge"
             p_CurrentLocation = Reg_Location & Entry
             p_Current_Status = "Removing Registry Keys"
 
@@ -264,9 +261,8 @@ Module Browsers
             Dim root As Microsoft.Win32.RegistryKey = Nothing
             Dim subKeyString As String = String.Empty
             Try
-                Dim rootKeyString As String = String.Empty
                 ' Only the container key is split and opened; Entry is deleted as a child of it.
-                rootKeyString = SearchEngine_for_registry.LeftOf(Reg_Location, "\")
+                Dim rootKeyString As String = SearchEngine_for_registry.LeftOf(Reg_Location, "\")
                 subKeyString = SearchEngine_for_registry.RightOf(Reg_Location, "\")
                 Select Case rootKeyString
                     Case "HKEY_CLASSES_ROOT"

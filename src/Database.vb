@@ -282,9 +282,6 @@ Module Database
         Dim HttpReq As HttpWebRequest = Nothing
         Dim HttpResp As HttpWebResponse = Nothing
         Dim Status As Boolean = True
-        Dim only_Line_as_column As List(Of String) = New List(Of String)
-        Dim temp_doc As XmlDocument
-        temp_doc = New XmlDocument
         If StatusOfCancel Then
             Exit Sub
         End If
@@ -826,9 +823,6 @@ Module Database
         Try
 
 
-            Dim columnCount As Integer
-            columnCount = ds.Tables(0).Columns.Count
-
             Dim dsTemp As DataSet
             dsTemp = New DataSet
 
@@ -864,9 +858,6 @@ Module Database
         Try
 
 
-            Dim columnCount As Integer
-            columnCount = ds.Tables(0).Columns.Count
-
             Dim dsTemp As DataSet
             dsTemp = New DataSet
 
@@ -899,9 +890,6 @@ Module Database
     Public Function Filter_as_query_for_browser(ByVal ds As DataSet, ByVal table_name As String, ByVal qryString As String) As List(Of String)
 
         Dim organizing As New List(Of String)
-
-        Dim columnCount As Integer
-        columnCount = ds.Tables(0).Columns.Count
 
         Dim dsTemp As DataSet
         dsTemp = New DataSet
@@ -1003,15 +991,9 @@ Module Database
     End Function
 
     Public Function Filter_for_Registry_Path(ByVal ds As DataSet, ByVal table_name As String, ByVal get_clm_in_array As String) As List(Of RegistryKey)
-        Dim columnCount As Integer
         Dim temp_list_folder_path As List(Of RegistryKey)
-        Dim Actual_registry_Path As String = Nothing
         temp_list_folder_path = New List(Of RegistryKey)
         temp_list_folder_path.Clear()
-        columnCount = ds.Tables(table_name).Columns.Count
-
-        Dim dsTemp As DataSet = New DataSet
-        dsTemp.Tables.Clear()
 
         Try
             For n As Integer = 0 To ds.Tables(table_name).Columns.Count - 1
